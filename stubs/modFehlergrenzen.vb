@@ -41,14 +41,14 @@ Public Module modFehlergrenzen
     End Sub
 
     ''' <summary>
-    ''' info gets "abbreviation,name,formula of 2nd order" of the state, datum the date of its
+    ''' info gets "abbreviation,name" of the state, datum the date of its
     ''' rules as yyyymmdd. An unknown state leaves both unchanged.
     ''' </summary>
     Public Sub GetInfoLand(ByVal kennLand As Integer, ByRef info As String, ByRef datum As Integer)
         If kennLand < 1 OrElse kennLand > mNamen.Length Then Return
         Dim z As Integer
         Zeile(kennLand, z, datum)
-        info = mKuerzel(kennLand - 1) & "," & mNamen(kennLand - 1) & "," & mA(z, 1) & "+" & mB(z, 1) & "*sqrt(L)"
+        info = mKuerzel(kennLand - 1) & "," & mNamen(kennLand - 1)
     End Sub
 
     ''' <summary>

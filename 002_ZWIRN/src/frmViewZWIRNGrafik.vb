@@ -120,6 +120,41 @@ Public Class FrmViewZWIRNGrafik
     ''' <summary>
     ''' Returns the number of points, which is 0 when there are none.
     ''' </summary>
+    ''' <summary>
+    ''' Drawing hook of the base: the points (with their keys while menViewPKZ is checked), the
+    ''' runs, the line numbers and the highlights asked for in mViewsTemp.
+    ''' </summary>
+    Public Overrides Sub DrawDaten(ByVal g As Graphics, ByVal opt As clsOptGrafik)
+        Dim pStrecken As NivDatenLib.clsZWIRNStrecken = mStreckenAll
+        If Not mHRStrecken Is Nothing Then pStrecken = mHRStrecken.GetStreckenHin()
+        If Not pStrecken Is Nothing Then
+            If mViewsZWIRN And VIEWZWIRN_STRECKEN Then DrawStrecken(pStrecken, g, Pens.Blue, opt)
+            If mViewsZWIRN And VIEWZWIRN_LINIENNR Then
+                For i As Integer = 0 To pStrecken.Count - 1
+                    DrawLinienNr(g, pStrecken(i), opt)
+                Next
+            End If
+        End If
+        If Not mPunkte Is Nothing Then
+            Dim myFont As New Font("Arial", 7.0)
+            For Each p As NivDatenLib.clsZWIRNPunkt In mPunkte.GetPunkte()
+                DrawSignatur2(g, p.YM, p.XM, Brushes.White, PenBlack, opt)
+                If menViewPKZ.Checked Then g.DrawString(Mid(p.PKZ, 1, 10) & "/" & Mid(p.PKZ, 11, 1), myFont, Brushes.Black, CSng(p.YM * opt.MassY + 5), CSng(-p.XM * opt.MassX + 5))
+            Next
+            If mViewsTemp And VIEWLAGETEMP_AKTPUNKT Then DrawLageAktPunkt(g, opt)
+        End If
+        If mViewsTemp And VIEWLAGETEMP_AKTSTRECKE Then DrawLageAktStrecke(g, opt)
+        If mViewsTemp And VIEWLAGETEMP_AKTLINIE Then DrawLageAktLinie(g, opt)
+    End Sub
+
+    ''' <summary>
+    ''' Requests of the info dialogs: the point of the point dialog becomes the current point.
+    ''' </summary>
+    Public Overrides Sub OnViewGrafikEvent(ByVal sender As Object, ByVal msg As Integer)
+        If TypeOf sender Is NivDatenLib.frmViewLINIVPunkt Then mPunkte.AktPunkt = CType(sender, NivDatenLib.frmViewLINIVPunkt).PunktInfo
+        UpdateByMsg(msg)
+    End Sub
+
     Public Overrides Function GetMinMaxYX(ByRef minY As Double, ByRef minX As Double,
                                            ByRef maxY As Double, ByRef maxX As Double) As Integer
         Dim AnzPoints As Integer = 0

@@ -39,6 +39,10 @@ Public Class clsZWIRNPunktdaten
         End Get
     End Property
 
+    Public Function GetPunkte() As IList(Of clsZWIRNPunkt)
+        Return mListe.Values
+    End Function
+
     ''' <summary>
     ''' Reads the point file: one point a line, "key;Y;X" with the 11-character key. Empty lines
     ''' and lines starting with # are skipped. Returns Nothing, or the malformed lines with their

@@ -58,6 +58,10 @@ Public Class clsZWIRNStrecke
         End Get
     End Property
 
+    Public Function Clone() As clsZWIRNStrecke
+        Return CType(MemberwiseClone(), clsZWIRNStrecke)
+    End Function
+
     ''' <summary>
     ''' Midpoint between the run's points; False when a point is missing.
     ''' </summary>

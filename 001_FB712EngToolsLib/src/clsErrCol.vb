@@ -78,7 +78,7 @@ Public Class clsErrCol
     ''' </summary>
     Public Function AddToFile(ByVal file As String, ByVal neu As Boolean) As clsErrCol
         Try
-            Using sw As New System.IO.StreamWriter(file, Not neu, System.Text.Encoding.Default)
+            Using sw As New System.IO.StreamWriter(file, Not neu)
                 For Each zl As String In GetLines()
                     sw.WriteLine(zl)
                 Next

@@ -317,13 +317,17 @@ Public Class ClsZWIRNDoc
             v.DurchLatte = s.Dh * If(kl AndAlso gr, (lm1 + lm2) / 2, If(kl, lm1, lm2)) * 0.000001
             latten.Add("D")
         End If
-        ' Graduation correction: with an odd number of set-ups the end point stands on the other
-        ' staff, so the difference of the staffs' zero points enters the height difference.
-        Dim ungerade As Integer = s.Anz_Aufst Mod 2
+        ' Graduation (zero point) correction: with an odd number of set-ups the end point stands on
+        ' the other staff, so dh holds the zero point of the start staff less that of the end staff.
+        ' La_Stand 1 and 2 name the staff on the start point: the smaller or the greater number.
         kl = Mittel(k, Function(x) x.KalTKl.Teilstrich, ts1)
         gr = klgr AndAlso Mittel(k, Function(x) x.KalTGr.Teilstrich, ts2)
-        If kl Then v.TStrich1 = ungerade * (Val(k(1).KalTKl.Teilstrich) - Val(k(0).KalTKl.Teilstrich)) * 0.000001
-        If gr Then v.TStrich2 = ungerade * (Val(k(1).KalTGr.Teilstrich) - Val(k(0).KalTGr.Teilstrich)) * 0.000001
+        If kl OrElse gr Then
+            Dim a0 As Integer = If((s.La_Stand = 1 OrElse s.La_Stand = 2) AndAlso (Val(k(1).Latte.Nr) > Val(k(0).Latte.Nr)) = (s.La_Stand = 2), 1, 0)
+            Dim f As Double = (s.Anz_Aufst Mod 2) * 0.000001
+            If kl Then v.TStrich1 = f * (Val(k(1 - a0).KalTKl.Teilstrich) - Val(k(a0).KalTKl.Teilstrich))
+            If gr Then v.TStrich2 = f * (Val(k(1 - a0).KalTGr.Teilstrich) - Val(k(a0).KalTGr.Teilstrich))
+        End If
         If kl AndAlso (gr OrElse Not klgr) Then
             v.TStrich12 = If(gr, (v.TStrich1 + v.TStrich2) / 2, v.TStrich1)
             latten.Add("S")

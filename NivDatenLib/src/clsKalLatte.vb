@@ -106,7 +106,7 @@ Public Class clsKalsLatten
         For Each file As String In System.IO.Directory.GetFiles(folder, "*.kal").OrderBy(Function(f) f)
             Dim kal As New clsKalLatte With {.FileKal = file, .Key = System.IO.Path.GetFileName(file)}
             Dim nr As Integer = 0, ok As Boolean = True
-            For Each zl As String In System.IO.File.ReadAllLines(file, System.Text.Encoding.Default)
+            For Each zl As String In System.IO.File.ReadAllLines(file)
                 nr += 1
                 If zl.Trim() = "" OrElse zl.TrimStart().StartsWith("#") Then Continue For
                 Dim i As Integer = zl.IndexOf("="c)

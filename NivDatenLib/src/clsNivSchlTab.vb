@@ -44,7 +44,7 @@ Public Class clsNivSchlTab
         Dim err As New clsErrCol
         err.Name = "Fehler beim Lesen der Schlüsseltabelle " & file
         Dim nr As Integer = 0
-        For Each zl As String In System.IO.File.ReadAllLines(file, System.Text.Encoding.Default)
+        For Each zl As String In System.IO.File.ReadAllLines(file)
             nr += 1
             If zl.Trim() = "" OrElse zl.TrimStart().StartsWith("#") Then Continue For
             Try

@@ -35,7 +35,7 @@ Public Class clsZWIRNStrecken
         Dim err As New clsErrCol
         err.Name = "Fehler beim Lesen der ZWIRN-Datei " & file
         Dim nr As Integer = 0
-        For Each zl As String In System.IO.File.ReadAllLines(file, System.Text.Encoding.Default)
+        For Each zl As String In System.IO.File.ReadAllLines(file)
             nr += 1
             If zl.Trim() = "" OrElse zl.TrimStart().StartsWith("#") Then Continue For
             Dim f() As String = zl.Split(";"c)

@@ -1,0 +1,27 @@
+Imports System.IO
+Imports ZWIRN
+
+''' <summary>
+''' The example set in a fresh folder, with program options that name its key table and
+''' calibrations, and a new project made from its raw data file.
+''' </summary>
+Public Module Beispiel
+    Public Function NeuesVerfahren(Optional ByVal workModus As Integer = 16 + 1 + 32) As ClsZWIRNDoc
+        Dim ziel As String = Path.Combine(Path.GetTempPath(), "zwirn_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(ziel, "kal"))
+        Dim quelle As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "beispiel")
+        For Each f As String In Directory.GetFiles(quelle, "*", SearchOption.AllDirectories)
+            File.Copy(f, Path.Combine(ziel, f.Substring(quelle.Length + 1)))
+        Next
+        gOptPrg = New clsOptPrg(Path.Combine(ziel, "ZWIRN.ini"))
+        gOptPrg.PfadProjekt = ziel
+        gOptPrg.PfadKals = Path.Combine(ziel, "kal")
+        gOptPrg.FileSchltab = Path.Combine(ziel, "schltab.dat")
+        gOptPrg.FGKennLand = 9
+        Assert.Null(gOptPrg.SaveOptions())
+        Dim prj As ClsZWIRNDoc = ClsZWIRNDoc.NewProjekt(Path.Combine(ziel, "beispiel.zwr"))
+        prj.FilePunktdaten = Path.Combine(ziel, "punkte.p")
+        prj.WorkModus = workModus
+        Return prj
+    End Function
+End Module

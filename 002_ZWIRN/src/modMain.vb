@@ -10,8 +10,15 @@ Public Module modMain
 
     Public Sub Main()
         Application.EnableVisualStyles()
-        gOptPrg = New clsOptPrg(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "ZWIRN", "ZWIRN.ini"))
-        FB712EngToolsLib.modFB712EngTools.ShowErrCol(gOptPrg.LoadOptions())
-        Application.Run(New frmMain)
+        Application.Run(Starten(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "ZWIRN", "ZWIRN.ini")))
     End Sub
+
+    ''' <summary>
+    ''' Loads the program options from the settings file and makes the main window.
+    ''' </summary>
+    Public Function Starten(ByVal fileOptionen As String) As frmMain
+        gOptPrg = New clsOptPrg(fileOptionen)
+        FB712EngToolsLib.modFB712EngTools.ShowErrCol(gOptPrg.LoadOptions())
+        Return New frmMain
+    End Function
 End Module

@@ -22,6 +22,7 @@ Public Module Beispiel
         Dim prj As ClsZWIRNDoc = ClsZWIRNDoc.NewProjekt(Path.Combine(ziel, "beispiel.zwr"))
         prj.FilePunktdaten = Path.Combine(ziel, "punkte.p")
         prj.WorkModus = workModus
+        prj.SaveProjekt()
         Return prj
     End Function
 End Module

@@ -42,6 +42,11 @@ Public Class HauptfensterTests
         Assert.Equal(frm.FrmGrafik.Controls("Pic").Width / 2, 3500800 * opt.MassY - opt.YUr, 3)
         Assert.Equal(frm.FrmGrafik.Controls("Pic").Height / 2, -5400300 * opt.MassX - opt.XUr, 3)
 
+        ' The point dialog's request makes its point the current one.
+        Dim dlg As New frmViewLINIVPunkt With {.PunktInfo = frm.Prj.Punktdaten("35240005000")}
+        frm.FrmGrafik.OnViewGrafikEvent(dlg, 5)
+        Assert.Same(dlg.PunktInfo, frm.FrmGrafik.Punkte.AktPunkt)
+
         frm.menProjekt.PerformClick()
         Dim projekt As frmEditProjekt = frm.MdiChildren.OfType(Of frmEditProjekt)().First()
         projekt.chkWorkPunktdaten.Checked = False

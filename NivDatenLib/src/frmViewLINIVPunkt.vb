@@ -1,9 +1,8 @@
 ''' <summary>
-''' Info dialog of a point: key, Y and X. "In Karte zeigen" raises ViewGrafikEvent with message 5
-''' (the current point) and closes the dialog.
+''' Info dialog of a point: key, Y and X; the map button asks for the current point (message 5).
 ''' </summary>
 Public Class frmViewLINIVPunkt
-    Public Event ViewGrafikEvent As FB712EngToolsLib.ViewGrafikEventHandler
+    Inherits frmViewInfo
 
     Private mPunkt As clsZWIRNPunkt
 
@@ -16,14 +15,13 @@ Public Class frmViewLINIVPunkt
         End Set
     End Property
 
-    Private Sub frmViewLINIVPunkt_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        lvwInfo.Items.Add("Punkt").SubItems.Add(frmViewZWIRNStrecke.PKZText(mPunkt.PKZ))
-        lvwInfo.Items.Add("Y [m]").SubItems.Add(Format(mPunkt.YM, "0.000"))
-        lvwInfo.Items.Add("X [m]").SubItems.Add(Format(mPunkt.XM, "0.000"))
+    Public Sub New()
+        mMsg = 5
     End Sub
 
-    Private Sub cmdGrafik_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdGrafik.Click
-        RaiseEvent ViewGrafikEvent(Me, 5)
-        Me.Close()
+    Private Sub frmViewLINIVPunkt_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        AddZeile("Punkt", PKZText(mPunkt.PKZ))
+        AddZeile("Y [m]", Format(mPunkt.YM, "0.000"))
+        AddZeile("X [m]", Format(mPunkt.XM, "0.000"))
     End Sub
 End Class

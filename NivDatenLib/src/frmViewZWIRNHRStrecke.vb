@@ -1,9 +1,9 @@
 ''' <summary>
-''' Info dialog of a forward run with its back run. "In Karte zeigen" raises ViewGrafikEvent with
-''' message 3 (the current run) and closes the dialog.
+''' Info dialog of a forward run with its back run; the map button asks for the current run
+''' (message 3).
 ''' </summary>
 Public Class frmViewZWIRNHRStrecke
-    Public Event ViewGrafikEvent As FB712EngToolsLib.ViewGrafikEventHandler
+    Inherits frmViewInfo
 
     Private mStrecke As clsZWIRNHRStrecke
 
@@ -16,8 +16,11 @@ Public Class frmViewZWIRNHRStrecke
         End Set
     End Property
 
-    Private Sub AddZeile(ByVal name As String, ByVal wert As String)
-        lvwInfo.Items.Add(name).SubItems.Add(wert)
+    Public Sub New()
+        mMsg = 3
+        Text = "Streckeninfo"
+        ClientSize = New Size(360, 420)
+        colWert.Width = 166
     End Sub
 
     ''' <summary>
@@ -25,8 +28,8 @@ Public Class frmViewZWIRNHRStrecke
     ''' </summary>
     Private Sub frmViewZWIRNHRStrecke_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         With mStrecke
-            AddZeile("AP", frmViewZWIRNStrecke.PKZText(.AP))
-            AddZeile("EP", frmViewZWIRNStrecke.PKZText(.EP))
+            AddZeile("AP", PKZText(.AP))
+            AddZeile("EP", PKZText(.EP))
             AddZeile("hr", .hr)
             AddZeile("Dh [m]", Format(.Dh, "0.00000"))
             AddZeile("Weg [m]", Format(.Weg, "0"))
@@ -40,13 +43,8 @@ Public Class frmViewZWIRNHRStrecke
             AddZeile(t & "Dh [m]", Format(s.Dh, "0.00000"))
             AddZeile(t & "Weg [m]", Format(s.Weg, "0"))
             AddZeile(t & "Linie", s.LinieS)
-            AddZeile(t & "Datum", frmViewZWIRNStrecke.DatumText(s.Datum))
+            AddZeile(t & "Datum", DatumText(s.Datum))
             AddZeile(t & "Genauigkeit", clsNivSchlTab.GetGenau(s.Genau))
         Next
-    End Sub
-
-    Private Sub cmdGrafik_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdGrafik.Click
-        RaiseEvent ViewGrafikEvent(Me, 3)
-        Me.Close()
     End Sub
 End Class

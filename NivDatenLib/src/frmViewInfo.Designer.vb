@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmViewZWIRNHRStrecke
+Partial Class frmViewInfo
     Inherits System.Windows.Forms.Form
 
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
@@ -40,7 +40,7 @@ Partial Class frmViewZWIRNHRStrecke
         Me.lvwInfo.Location = New System.Drawing.Point(12, 12)
         Me.lvwInfo.MultiSelect = False
         Me.lvwInfo.Name = "lvwInfo"
-        Me.lvwInfo.Size = New System.Drawing.Size(336, 358)
+        Me.lvwInfo.Size = New System.Drawing.Size(296, 88)
         Me.lvwInfo.TabIndex = 0
         Me.lvwInfo.UseCompatibleStateImageBehavior = False
         Me.lvwInfo.View = System.Windows.Forms.View.Details
@@ -53,12 +53,12 @@ Partial Class frmViewZWIRNHRStrecke
         'colWert
         '
         Me.colWert.Text = "Wert"
-        Me.colWert.Width = 166
+        Me.colWert.Width = 126
         '
         'cmdGrafik
         '
         Me.cmdGrafik.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.cmdGrafik.Location = New System.Drawing.Point(186, 382)
+        Me.cmdGrafik.Location = New System.Drawing.Point(146, 112)
         Me.cmdGrafik.Name = "cmdGrafik"
         Me.cmdGrafik.Size = New System.Drawing.Size(100, 26)
         Me.cmdGrafik.TabIndex = 1
@@ -69,28 +69,28 @@ Partial Class frmViewZWIRNHRStrecke
         '
         Me.cmdClose.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmdClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.cmdClose.Location = New System.Drawing.Point(292, 382)
+        Me.cmdClose.Location = New System.Drawing.Point(252, 112)
         Me.cmdClose.Name = "cmdClose"
         Me.cmdClose.Size = New System.Drawing.Size(75, 26)
         Me.cmdClose.TabIndex = 2
         Me.cmdClose.Text = "Schließen"
         Me.cmdClose.UseVisualStyleBackColor = True
         '
-        'frmViewZWIRNHRStrecke
+        'frmViewInfo
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.cmdClose
-        Me.ClientSize = New System.Drawing.Size(360, 420)
+        Me.ClientSize = New System.Drawing.Size(320, 150)
         Me.Controls.Add(Me.cmdClose)
         Me.Controls.Add(Me.cmdGrafik)
         Me.Controls.Add(Me.lvwInfo)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "frmViewZWIRNHRStrecke"
+        Me.Name = "frmViewInfo"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        Me.Text = "Streckeninfo"
+        Me.Text = "Punktinfo"
         Me.ResumeLayout(False)
 
     End Sub

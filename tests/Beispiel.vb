@@ -1,6 +1,9 @@
 Imports System.IO
 Imports ZWIRN
 
+' The tests share the program's globals (gOptPrg, gKalsLatten), so they run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The example set in a fresh folder, with program options that name its key table and
 ''' calibrations, and a new project made from its raw data file.

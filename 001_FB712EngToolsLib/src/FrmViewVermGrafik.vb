@@ -182,6 +182,14 @@ Public Class FrmViewVermGrafik
         g.DrawEllipse(pen, py, px, 7, 7)
     End Sub
 
+    ''' <summary>
+    ''' Pic fills what the tool panel leaves only while it lies in front of it, whatever order a
+    ''' derived form's designer gave the two.
+    ''' </summary>
+    Private Sub FrmViewVermGrafik_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        Pic.BringToFront()
+    End Sub
+
     Private Sub Pic_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Pic.Paint
         If Not mWithData Then Exit Sub
         e.Graphics.TranslateTransform(-mOptView.YUr, -mOptView.XUr)

@@ -105,19 +105,15 @@ Public Class clsKalsLatten
         err.Name = "Fehler beim Lesen der Kalibrierdateien"
         For Each file As String In System.IO.Directory.GetFiles(folder, "*.kal").OrderBy(Function(f) f)
             Dim kal As New clsKalLatte With {.FileKal = file, .Key = System.IO.Path.GetFileName(file)}
-            Dim nr As Integer = 0, ok As Boolean = True
-            For Each zl As String In System.IO.File.ReadAllLines(file)
-                nr += 1
-                If zl.Trim() = "" OrElse zl.TrimStart().StartsWith("#") Then Continue For
-                Dim i As Integer = zl.IndexOf("="c)
-                Try
+            Dim errKal As clsErrCol = LeseDatei(file, "",
+                Sub(zl)
+                    Dim i As Integer = zl.IndexOf("="c)
                     If i < 0 OrElse Not kal.SetWert(zl.Substring(0, i), zl.Substring(i + 1)) Then Throw New FormatException()
-                Catch
-                    err.AddString(System.IO.Path.GetFileName(file) & " Zeile " & nr & ": " & zl)
-                    ok = False
-                End Try
+                End Sub)
+            For i As Integer = 0 To If(errKal Is Nothing, 0, errKal.Count) - 1
+                err.AddString(kal.Key & " " & CStr(errKal(i)))
             Next
-            If ok Then mListe.Add(kal)
+            If errKal Is Nothing Then mListe.Add(kal)
         Next
         If err.Count = 0 Then Return Nothing
         Return err

@@ -41,20 +41,7 @@ Public Class clsNivSchlTab
     ''' Reads the key table file. Returns Nothing, or the malformed lines with their numbers.
     ''' </summary>
     Public Function ReadFile(ByVal file As String) As clsErrCol
-        Dim err As New clsErrCol
-        err.Name = "Fehler beim Lesen der Schlüsseltabelle " & file
-        Dim nr As Integer = 0
-        For Each zl As String In System.IO.File.ReadAllLines(file)
-            nr += 1
-            If zl.Trim() = "" OrElse zl.TrimStart().StartsWith("#") Then Continue For
-            Try
-                AddSatz(zl.Split(";"c))
-            Catch
-                err.AddString("Zeile " & nr & ": " & zl)
-            End Try
-        Next
-        If err.Count = 0 Then Return Nothing
-        Return err
+        Return LeseDatei(file, "Fehler beim Lesen der Schlüsseltabelle " & file, Sub(zl) AddSatz(zl.Split(";"c)))
     End Function
 
     ''' <summary>

@@ -49,26 +49,16 @@ Public Class clsZWIRNPunktdaten
     ''' numbers.
     ''' </summary>
     Public Function ReadFile(ByVal file As String) As clsErrCol
-        Dim err As New clsErrCol
-        err.Name = "Fehler beim Lesen der Punktdatei " & file
-        Dim nr As Integer = 0
-        For Each zl As String In System.IO.File.ReadAllLines(file)
-            nr += 1
-            If zl.Trim() = "" OrElse zl.TrimStart().StartsWith("#") Then Continue For
-            Dim f() As String = zl.Split(";"c)
-            Try
+        Return LeseDatei(file, "Fehler beim Lesen der Punktdatei " & file,
+            Sub(zl)
+                Dim f() As String = zl.Split(";"c)
                 If f.Length <> 3 OrElse f(0).Trim().Length <> 11 Then Throw New FormatException()
                 Dim p As New clsZWIRNPunkt
                 p.PKZ = f(0).Trim()
                 p.YM = Double.Parse(f(1), CultureInfo.InvariantCulture)
                 p.XM = Double.Parse(f(2), CultureInfo.InvariantCulture)
                 mListe(p.PKZ) = p
-            Catch
-                err.AddString("Zeile " & nr & ": " & zl)
-            End Try
-        Next
-        If err.Count = 0 Then Return Nothing
-        Return err
+            End Sub)
     End Function
 
     ''' <summary>

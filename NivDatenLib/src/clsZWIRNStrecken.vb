@@ -32,14 +32,9 @@ Public Class clsZWIRNStrecken
     ''' Nothing, or the malformed lines with their numbers.
     ''' </summary>
     Public Function ReadFile(ByVal file As String) As clsErrCol
-        Dim err As New clsErrCol
-        err.Name = "Fehler beim Lesen der ZWIRN-Datei " & file
-        Dim nr As Integer = 0
-        For Each zl As String In System.IO.File.ReadAllLines(file)
-            nr += 1
-            If zl.Trim() = "" OrElse zl.TrimStart().StartsWith("#") Then Continue For
-            Dim f() As String = zl.Split(";"c)
-            Try
+        Return LeseDatei(file, "Fehler beim Lesen der ZWIRN-Datei " & file,
+            Sub(zl)
+                Dim f() As String = zl.Split(";"c)
                 If f.Length <> 18 OrElse f(0).Trim().Length <> 11 OrElse f(1).Trim().Length <> 11 Then Throw New FormatException()
                 Dim s As New clsZWIRNStrecke
                 s.AP = f(0).Trim()
@@ -62,12 +57,7 @@ Public Class clsZWIRNStrecken
                 s.AblFolge = Integer.Parse(f(17))
                 s.dhV = s.Dh
                 mListe.Add(s)
-            Catch
-                err.AddString("Zeile " & nr & ": " & zl)
-            End Try
-        Next
-        If err.Count = 0 Then Return Nothing
-        Return err
+            End Sub)
     End Function
 
     ''' <summary>

@@ -4,6 +4,27 @@
 Public Module modZWIRNDaten
 
     ''' <summary>
+    ''' Hands each line of the file that is neither empty nor starts with # to lies. A line that
+    ''' lies rejects with an exception comes back with its number in the returned collection, named
+    ''' titel; Nothing when all lines were read.
+    ''' </summary>
+    Public Function LeseDatei(ByVal file As String, ByVal titel As String, ByVal lies As Action(Of String)) As FB712EngToolsLib.clsErrCol
+        Dim err As New FB712EngToolsLib.clsErrCol With {.Name = titel}
+        Dim nr As Integer = 0
+        For Each zl As String In System.IO.File.ReadAllLines(file)
+            nr += 1
+            If zl.Trim() = "" OrElse zl.TrimStart().StartsWith("#") Then Continue For
+            Try
+                lies(zl)
+            Catch
+                err.AddString("Zeile " & nr & ": " & zl)
+            End Try
+        Next
+        If err.Count = 0 Then Return Nothing
+        Return err
+    End Function
+
+    ''' <summary>
     ''' Lines of the page "Zusammenfassung der Headerdaten": each header value that occurs in the
     ''' runs, once, decoded through the key table. Without FlgLinie the line numbers are shown split
     ''' into type, number and part, as on the correction pages.

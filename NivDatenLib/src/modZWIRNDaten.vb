@@ -30,23 +30,25 @@ Public Module modZWIRNDaten
     ''' into type, number and part, as on the correction pages.
     ''' </summary>
     Public Function MakeProtHeaderdaten(ByVal rStrecken As clsZWIRNStrecken, ByVal rSchlTab As clsNivSchlTab, ByVal FlgLinie As Boolean) As ArrayList
-        Dim gruppen As New List(Of KeyValuePair(Of String, Func(Of clsZWIRNStrecke, String))) From {
-            New KeyValuePair(Of String, Func(Of clsZWIRNStrecke, String))("Linien/Schleifen", Function(s) If(FlgLinie, s.LinieS, "(" & Mid(s.LinieS, 1, 1) & ") " & Mid(s.LinieS, 2, 3) & " " & Mid(s.LinieS, 5, 2))),
-            New KeyValuePair(Of String, Func(Of clsZWIRNStrecke, String))("Arbeitsnummern", Function(s) s.Arb_Nr),
-            New KeyValuePair(Of String, Func(Of clsZWIRNStrecke, String))("Messungsstellen", Function(s) rSchlTab.GetStelleByBeob(s.Beob)),
-            New KeyValuePair(Of String, Func(Of clsZWIRNStrecke, String))("Beobachter", Function(s) s.Beob & " = " & rSchlTab.GetBeob(s.Beob)),
-            New KeyValuePair(Of String, Func(Of clsZWIRNStrecke, String))("Instrumente", Function(s) s.Instr & " = " & rSchlTab.GetInstrTyp(rSchlTab.GetInstrTypNr(s.Instr)) & " Nr. " & rSchlTab.GetInstrNr(s.Instr)),
-            New KeyValuePair(Of String, Func(Of clsZWIRNStrecke, String))("Lattenpaare", Function(s) s.Latten & " = " & rSchlTab.GetLatte1Typ(s.Latten) & " Nr. " & rSchlTab.GetLatte1Nr(s.Latten) & " / " & rSchlTab.GetLatte2Typ(s.Latten) & " Nr. " & rSchlTab.GetLatte2Nr(s.Latten)),
-            New KeyValuePair(Of String, Func(Of clsZWIRNStrecke, String))("Ablesefolgen", Function(s) clsNivSchlTab.GetAblFolge(s.AblFolge)),
-            New KeyValuePair(Of String, Func(Of clsZWIRNStrecke, String))("Meßgenauigkeiten (ZS)", Function(s) clsNivSchlTab.GetGenau(s.Genau))}
+        Dim titel() As String = {"Linien/Schleifen", "Arbeitsnummern", "Messungsstellen", "Beobachter", "Instrumente",
+                                 "Lattenpaare", "Ablesefolgen", "Meßgenauigkeiten (ZS)"}
+        Dim wert() As Func(Of clsZWIRNStrecke, String) = {
+            Function(s) If(FlgLinie, s.LinieS, "(" & Mid(s.LinieS, 1, 1) & ") " & Mid(s.LinieS, 2, 3) & " " & Mid(s.LinieS, 5, 2)),
+            Function(s) s.Arb_Nr,
+            Function(s) rSchlTab.GetStelleByBeob(s.Beob),
+            Function(s) s.Beob & " = " & rSchlTab.GetBeob(s.Beob),
+            Function(s) s.Instr & " = " & rSchlTab.GetInstrTyp(rSchlTab.GetInstrTypNr(s.Instr)) & " Nr. " & rSchlTab.GetInstrNr(s.Instr),
+            Function(s) s.Latten & " = " & rSchlTab.GetLatte1Typ(s.Latten) & " Nr. " & rSchlTab.GetLatte1Nr(s.Latten) & " / " & rSchlTab.GetLatte2Typ(s.Latten) & " Nr. " & rSchlTab.GetLatte2Nr(s.Latten),
+            Function(s) clsNivSchlTab.GetAblFolge(s.AblFolge),
+            Function(s) clsNivSchlTab.GetGenau(s.Genau)}
         Dim vec As New ArrayList
-        For Each g As KeyValuePair(Of String, Func(Of clsZWIRNStrecke, String)) In gruppen
+        For g As Integer = 0 To titel.Length - 1
             Dim werte As New List(Of String)
             For i As Integer = 0 To rStrecken.Count - 1
-                Dim w As String = g.Value(rStrecken(i))
+                Dim w As String = wert(g)(rStrecken(i))
                 If Not werte.Contains(w) Then werte.Add(w)
             Next
-            vec.Add(g.Key & ":")
+            vec.Add(titel(g) & ":")
             For Each w As String In werte
                 vec.Add("    " & w)
             Next

@@ -118,11 +118,8 @@ Public Class FrmViewZWIRNGrafik
     End Sub
 
     ''' <summary>
-    ''' Returns the number of points, which is 0 when there are none.
-    ''' </summary>
-    ''' <summary>
-    ''' Drawing hook of the base: the points (with their keys while menViewPKZ is checked), the
-    ''' runs, the line numbers and the highlights asked for in mViewsTemp.
+    ''' Drawing hook of the base: the points (with their keys while view bit 4 of menViewPKZ is
+    ''' on), the runs, the line numbers and the highlights asked for in mViewsTemp.
     ''' </summary>
     Public Overrides Sub DrawDaten(ByVal g As Graphics, ByVal opt As clsOptGrafik)
         Dim pStrecken As NivDatenLib.clsZWIRNStrecken = mStreckenAll
@@ -139,7 +136,7 @@ Public Class FrmViewZWIRNGrafik
             Dim myFont As New Font("Arial", 7.0)
             For Each p As NivDatenLib.clsZWIRNPunkt In mPunkte.GetPunkte()
                 DrawSignatur2(g, p.YM, p.XM, Brushes.White, PenBlack, opt)
-                If menViewPKZ.Checked Then g.DrawString(Mid(p.PKZ, 1, 10) & "/" & Mid(p.PKZ, 11, 1), myFont, Brushes.Black, CSng(p.YM * opt.MassY + 5), CSng(-p.XM * opt.MassX + 5))
+                If IsView(4) Then g.DrawString(Mid(p.PKZ, 1, 10) & "/" & Mid(p.PKZ, 11, 1), myFont, Brushes.Black, CSng(p.YM * opt.MassY + 5), CSng(-p.XM * opt.MassX + 5))
             Next
             If mViewsTemp And VIEWLAGETEMP_AKTPUNKT Then DrawLageAktPunkt(g, opt)
         End If
@@ -155,6 +152,9 @@ Public Class FrmViewZWIRNGrafik
         UpdateByMsg(msg)
     End Sub
 
+    ''' <summary>
+    ''' Returns the number of points, which is 0 when there are none.
+    ''' </summary>
     Public Overrides Function GetMinMaxYX(ByRef minY As Double, ByRef minX As Double,
                                            ByRef maxY As Double, ByRef maxX As Double) As Integer
         Dim AnzPoints As Integer = 0

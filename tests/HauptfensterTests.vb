@@ -1,3 +1,6 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
 Imports NivDatenLib
 Imports ZWIRN
 
@@ -55,6 +58,66 @@ Public Class HauptfensterTests
         projekt.chkWorkPunktdaten.Checked = True
         Assert.Equal(5, frm.FrmGrafik.Punkte.Count)
         Assert.Same(frm.Prj.Punktdaten("35240001000"), frm.Prj.AllStrecken(0).PunktA)
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The program options as the main window opens them; OK checks the entries, saves them and
+    ''' loads key table and calibrations.
+    ''' </summary>
+    <Fact>
+    Public Sub ProgrammoptionenMitOKGespeichert()
+        Dim ziel As String = Path.GetDirectoryName(Beispiel.NeuesVerfahren().FilePrj)
+        gOptPrg = New clsOptPrg(Path.Combine(ziel, "neu", "ZWIRN.ini"))
+        gKalsLatten = Nothing
+        Using frm As New frmEditPrg
+            frm.Edit = True
+            AddHandler frm.Shown, Sub()
+                                      frm.txtDirProjekte.Text = ziel
+                                      frm.txtFileSchlTab.Text = Path.Combine(ziel, "schltab.dat")
+                                      frm.txtDirKals.Text = Path.Combine(ziel, "kal")
+                                      frm.cbLaender.SelectedIndex = 0
+                                      frm.cmdOK.PerformClick()
+                                  End Sub
+            frm.ShowDialog()
+        End Using
+        Assert.Contains("PfadProjekt=" & ziel, File.ReadAllText(gOptPrg.FileOptionen))
+        Assert.Equal(3, gKalsLatten.Count)
+    End Sub
+
+    ''' <summary>
+    ''' A column click sorts the result list by that column; the list is refilled afterwards.
+    ''' </summary>
+    <Fact>
+    Public Sub ErgebnislisteNachSpalteSortiert()
+        Dim frm As frmMain = Starten()
+        Dim liste As frmViewLResult = frm.MdiChildren.OfType(Of frmViewLResult)().First()
+        Dim klick As MethodInfo = GetType(ListView).GetMethod("OnColumnClick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        klick.Invoke(liste.viewStrecken, {New ColumnClickEventArgs(4)})
+        Application.DoEvents()
+        Dim zeilen As ListView.ListViewItemCollection = liste.viewStrecken.Items
+        Assert.Equal("35240002000 35240004000", zeilen(0).SubItems(2).Text & " " & zeilen(0).SubItems(3).Text)
+        Assert.Equal("35240004000 35240005000", zeilen(3).SubItems(2).Text & " " & zeilen(3).SubItems(3).Text)
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The wheel reaches the map through its form and zooms by one step about the mouse.
+    ''' </summary>
+    <Fact>
+    Public Sub MausradZoomtUmDieMaus()
+        Dim frm As frmMain = Starten()
+        Dim karte As FB712EngToolsLib.FrmViewVermGrafik = frm.FrmGrafik
+        Dim m As Drawing.Point = karte.Controls("Pic").PointToClient(Cursor.Position)
+        Dim opt As FB712EngToolsLib.clsOptGrafik = karte.OptView
+        Dim mass As Double = opt.MassY
+        Dim y As Double = (m.X + opt.YUr) / opt.MassY
+        Dim x As Double = (m.Y + opt.XUr) / opt.MassX
+        Dim rad As MethodInfo = GetType(Control).GetMethod("OnMouseWheel", BindingFlags.NonPublic Or BindingFlags.Instance)
+        rad.Invoke(karte, {New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120)})
+        Assert.Equal(mass * 1.25, opt.MassY, 9)
+        Assert.Equal(y, (m.X + opt.YUr) / opt.MassY, 6)
+        Assert.Equal(x, (m.Y + opt.XUr) / opt.MassX, 6)
         frm.Close()
     End Sub
 End Class

@@ -234,14 +234,17 @@ Public Class FrmViewVermGrafik
     End Sub
 
     ''' <summary>
-    ''' Zooms by 1.25 per notch about the mouse position, which keeps its map point.
+    ''' Zooms by 1.25 per notch about the mouse position, which keeps its map point. The form takes
+    ''' the wheel: Mono gives it to the focused control, which Pic never is, and on Windows Pic
+    ''' passes it on to the form.
     ''' </summary>
-    Private Sub Pic_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Pic.MouseWheel
+    Private Sub FrmViewVermGrafik_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseWheel
         Dim f As Double = If(e.Delta > 0, 1.25, 0.8)
+        Dim m As Point = Pic.PointToClient(MousePosition)
         mOptView.MassY = mOptView.MassY * f
         mOptView.MassX = mOptView.MassY
-        mOptView.YUr = (mOptView.YUr + e.X) * f - e.X
-        mOptView.XUr = (mOptView.XUr + e.Y) * f - e.Y
+        mOptView.YUr = (mOptView.YUr + m.X) * f - m.X
+        mOptView.XUr = (mOptView.XUr + m.Y) * f - m.Y
         mViewsTemp = 0
         AktAllView()
     End Sub

@@ -43,7 +43,6 @@ Partial Class frmEditAuswahlKal
         '
         'cmdBreak
         '
-        Me.cmdBreak.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.cmdBreak.Location = New System.Drawing.Point(158, 246)
         Me.cmdBreak.Name = "cmdBreak"
         Me.cmdBreak.Size = New System.Drawing.Size(93, 32)
@@ -53,7 +52,6 @@ Partial Class frmEditAuswahlKal
         '
         'cmdOK
         '
-        Me.cmdOK.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.cmdOK.Location = New System.Drawing.Point(31, 246)
         Me.cmdOK.Name = "cmdOK"
         Me.cmdOK.Size = New System.Drawing.Size(93, 32)

@@ -266,6 +266,7 @@ Public Class frmEditAuswahlKal
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
 
         mOK = True
+        Me.DialogResult = DialogResult.OK
 
     End Sub
 
@@ -312,6 +313,7 @@ Public Class frmEditAuswahlKal
 
     Private Sub cmdBreak_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBreak.Click
         mOK = False
+        Me.DialogResult = DialogResult.Cancel
 
     End Sub
 End Class

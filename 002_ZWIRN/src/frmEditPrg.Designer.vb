@@ -62,7 +62,6 @@ Partial Class frmEditPrg
         '
         'cmdBreak
         '
-        Me.cmdBreak.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.cmdBreak.Location = New System.Drawing.Point(207, 381)
         Me.cmdBreak.Name = "cmdBreak"
         Me.cmdBreak.Size = New System.Drawing.Size(93, 32)
@@ -72,7 +71,6 @@ Partial Class frmEditPrg
         '
         'cmdOK
         '
-        Me.cmdOK.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.cmdOK.Location = New System.Drawing.Point(80, 381)
         Me.cmdOK.Name = "cmdOK"
         Me.cmdOK.Size = New System.Drawing.Size(93, 32)

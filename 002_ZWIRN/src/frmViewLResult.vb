@@ -224,7 +224,9 @@ Public Class frmViewLResult
                     Return
             End Select
         End With
-        HRStreckenToView(mSortStr)
+        ' Refilled once the header is done with the click: Mono's list view still uses the clicked
+        ' column after this handler, and the refill removes it.
+        BeginInvoke(New Action(Of SortedList)(AddressOf HRStreckenToView), mSortStr)
     End Sub
     ''' <summary>
     ''' The key is start point, end point and padded index, compared as text. The index makes every

@@ -8,6 +8,15 @@ Public Class AuswertungTests
         Return prj.KorrStaende(hr.IdxKorrStand).Kenn
     End Function
 
+    ''' <summary>
+    ''' The protocol line n lines after the legend of an exceeded limit on the page "gemittelte
+    ''' Strecken".
+    ''' </summary>
+    Private Shared Function Nachlegende(ByVal prj As ClsZWIRNDoc, ByVal n As Integer) As String
+        Dim zeilen() As String = File.ReadAllLines(prj.FileProtokoll)
+        Return zeilen(Array.FindIndex(zeilen, Function(z) z.EndsWith("# = Überschreitung des zulässigen Widerspruches")) + n)
+    End Function
+
     <Fact>
     Public Sub AuswertungDesBeispiels()
         Dim prj As ClsZWIRNDoc = Beispiel.NeuesVerfahren()
@@ -26,6 +35,8 @@ Public Class AuswertungTests
         Assert.Contains("*** Überschreitung des zulässigen Widerspruches ***", prot)
         Assert.Contains("*** 1 Strecke kann für die Auswertung nicht berücksichtigt werden ***", prot)
         Assert.Contains("Diese Berechnung bezieht sich auf 4 Strecken", prot)
+        Assert.Contains("3524000100 - 3524000200", prot)
+        Assert.Equal("", Nachlegende(prj, 2))
         Assert.Contains("Kalibrierdatei             :        4711.kal", prot)
         Assert.DoesNotContain("4711_2019.kal", prot)
         Dim liniv() As String = File.ReadAllLines(prj.FileLINIV)
@@ -35,6 +46,10 @@ Public Class AuswertungTests
         Dim nimeda() As String = File.ReadAllLines(prj.FileNIMEDA)
         Assert.Equal(6, nimeda.Length)
         Assert.Equal("35240004000;35240005000;2.00000;30;1001;-20;20;1;1;101201;101201;1;1", nimeda(3))
+        ' The same page without the accuracy pages.
+        prj.ProtModus -= ClsZWIRNProt.PROT_FEHLER
+        Assert.Null(prj.Auswerten())
+        Assert.Equal("", Nachlegende(prj, 2))
     End Sub
 
     <Fact>
@@ -65,6 +80,12 @@ Public Class AuswertungTests
         Assert.Contains("Zulässige Widersprüche unbekannt", prot)
         Assert.Contains("entfällt, da ZS unbekannt", prot)
         Assert.Contains(err.GetStringAll(), prot)
+
+        ' Forward and back run of differing order: the "*" stays beside the class.
+        File.WriteAllText(prj.FileZWIRN, File.ReadAllText(prj.FileZWIRN).Replace(";101201;1;1;12052024;1410", ";101201;2;1;12052024;1410"))
+        gOptPrg.FGKennLand = 9
+        Assert.Null(prj.Auswerten())
+        Assert.Contains(" 1  2 *1", File.ReadAllText(prj.FileProtokoll))
     End Sub
 
     <Fact>
@@ -106,6 +127,10 @@ Public Class AuswertungTests
         ' Without temperature (Trigo run) U falls back to S.
         Assert.Equal("S", Stand(prj, prj.HRStrecken(5)))
         Assert.Contains("Es konnten nicht alle gewünschten Verbesserungen ermittelt werden", File.ReadAllText(prj.FileProtokoll))
+        ' The back run's staff correction keeps its sign, as in every state.
+        prj.IdxKorrStand = prj.KorrStaende.FindIndex(Function(k) k.Kenn = "D")
+        Assert.Null(prj.Auswerten())
+        Assert.Contains("dLM Korr.   !    0.0000136  !    -0.0000136", File.ReadAllText(prj.FileProtokoll))
     End Sub
 
     <Theory>
@@ -139,6 +164,21 @@ Public Class AuswertungTests
         paar.Latte2.KalUse = clsZWIRNKalLatte.enuKalUse.Keine
         Assert.Null(prj.Auswerten())
         Assert.Equal("R", Stand(prj, prj.HRStrecken(0)))
+
+        ' The pair's dialog: the newest calibration of 4711 and 4712 chosen by hand and OK.
+        Dim alt As clsKalLatte = paar.Latte1.KalLatte
+        Using frm As New frmEditAuswahlKal With {.Lattenpaar = paar, .Kals = gKalsLatten}
+            AddHandler frm.Shown, Sub()
+                                      frm.cbDatum1.SelectedIndex = 0
+                                      frm.optManuell2.Checked = True
+                                      frm.cmdOK.PerformClick()
+                                  End Sub
+            frm.ShowDialog()
+        End Using
+        Assert.False(alt.Used)
+        Assert.True(paar.Latte1.KalLatte.Used)
+        Assert.NotSame(alt, paar.Latte1.KalLatte)
+        Assert.True(paar.Latte2.KalLatte.Used)
     End Sub
 
     <Fact>

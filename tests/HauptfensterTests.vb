@@ -98,6 +98,10 @@ Public Class HauptfensterTests
         Dim zeilen As ListView.ListViewItemCollection = liste.viewStrecken.Items
         Assert.Equal("35240002000 35240004000", zeilen(0).SubItems(2).Text & " " & zeilen(0).SubItems(3).Text)
         Assert.Equal("35240004000 35240005000", zeilen(3).SubItems(2).Text & " " & zeilen(3).SubItems(3).Text)
+        ' By the corrected difference: 0.30019, 1.23448, 1.735, 2.0 m.
+        klick.Invoke(liste.viewStrecken, {New ColumnClickEventArgs(12)})
+        Application.DoEvents()
+        Assert.Equal("-0.30019 1.23448 1.73500 2.00000", String.Join(" ", zeilen.Cast(Of ListViewItem)().Select(Function(z) z.SubItems(12).Text)))
         frm.Close()
     End Sub
 

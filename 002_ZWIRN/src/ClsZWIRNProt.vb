@@ -298,7 +298,7 @@ Public Class ClsZWIRNProt
         Mid(zl3, pB) = "dLM Korr."
         Mid(zl3, pH + 5) = Format2(s.Hin.Verb.DurchLatte, "#0.0000000")
         If St <> 8 Then
-          Mid(zl3, pR + 5) = Format2(-s.Rueck.Verb.DurchLatte, "#0.0000000")
+          Mid(zl3, pR + 5) = Format2(s.Rueck.Verb.DurchLatte, "#0.0000000")
         End If
 
       Case "E", "F"
@@ -369,7 +369,7 @@ Public Class ClsZWIRNProt
 
       'Punktbezeichnungen
       zl5 = New String(" "c, st0)
-      Mid(zl5, 12) = "-"
+      Mid(zl5, Mr + 12) = "-"
       Mid(zl5, Mr + 1) = Mid(s.AP, 1, 5)
       Mid(zl5, Mr + 6) = Mid(s.AP, 6, 5)
       Mid(zl5, Mr + 14) = Mid(s.EP, 1, 5)
@@ -1506,7 +1506,7 @@ Fehlerbehandlung:
     If gaAlle Then protMittel.AddString(New String(" "c, mProtRand) & " * = Widersprüchliche Angaben zu Hin- und Rückmessung")
     If gbAlle Then protMittel.AddString(New String(" "c, mProtRand) & " # = Überschreitung des zulässigen Widerspruches")
     If gcAlle Then protMittel.AddString(New String(" "c, mProtRand) & "     Zulässige Widersprüche unbekannt")
-    If gaAlle Or gb Or gc Then protMittel.AddString("")
+    If gaAlle Or gbAlle Or gcAlle Then protMittel.AddString("")
 
     If unUseStrecke > 0 Then
       protMittel.AddString("")
@@ -1624,14 +1624,14 @@ Fehlerbehandlung:
       End If
 
       ' In this class ErrHaelfte is set only by MakeProtGenau, so the column shows the class from
-      ' its last pass over these objects. Class 1 goes to Lg, class 2 to Lg + 2 and any other
-      ' value to Lg + 4; Lg + 4 = 78 still fits in the 80 columns.
+      ' its last pass over these objects. Class 1 goes to Lg + 1, class 2 to Lg + 3 and any other
+      ' value to Lg + 5, behind the "*" at Lg; Lg + 5 = 79 still fits in the 80 columns.
       If mystrecke.ErrHaelfte = 1 Then
-        Mid(rst, (Lg)) = CStr(mystrecke.ErrHaelfte)
+        Mid(rst, (Lg + 1)) = CStr(mystrecke.ErrHaelfte)
       ElseIf mystrecke.ErrHaelfte = 2 Then
-        Mid(rst, (Lg + 2)) = CStr(mystrecke.ErrHaelfte)
+        Mid(rst, (Lg + 3)) = CStr(mystrecke.ErrHaelfte)
       Else
-        Mid(rst, (Lg + 4)) = CStr(mystrecke.ErrHaelfte)
+        Mid(rst, (Lg + 5)) = CStr(mystrecke.ErrHaelfte)
       End If
 
       Mid(rst, (Ze)) = mystrecke.Hin.LinieS
@@ -1689,7 +1689,7 @@ Fehlerbehandlung:
     If gaAlle Then protMittel.AddString(New String(" "c, mProtRand) & " * = Widersprüchliche Angaben zu Hin- und Rückmessung")
     If gbAlle Then protMittel.AddString(New String(" "c, mProtRand) & " # = Überschreitung des zulässigen Widerspruches")
     If gcAlle Then protMittel.AddString(New String(" "c, mProtRand) & "     Zulässige Widersprüche unbekannt")
-    If gaAlle Or gb Or gc Then protMittel.AddString("")
+    If gaAlle Or gbAlle Or gcAlle Then protMittel.AddString("")
 
     If unUseStrecke > 0 Then
       protMittel.AddString("")

@@ -219,9 +219,9 @@ Public Class frmEditAuswahlKal
             ' unchanged.
             If cbDatum1.SelectedIndex >= 0 Then
                 AKal = cbDatum1.SelectedItem
+                If mPaar.Latte1.KalLatte IsNot Nothing Then mPaar.Latte1.KalLatte.Used = False
                 AKal.Used = True
                 mPaar.Latte1.KalLatte = AKal
-                mPaar.Latte1.KalLatte.Used = False
                 mPaar.Latte1.KalUse = clsZWIRNKalLatte.enuKalUse.Manuell
             Else
                 AErrCol.AddString("Es steht keine Kalibrierung für die Latte " & mPaar.Latte1.NrLatte & " zur Auswahl")
@@ -238,9 +238,9 @@ Public Class frmEditAuswahlKal
         If optManuell2.Checked Then
             If cbDatum2.SelectedIndex >= 0 Then
                 AKal = cbDatum2.SelectedItem
+                If mPaar.Latte2.KalLatte IsNot Nothing Then mPaar.Latte2.KalLatte.Used = False
                 AKal.Used = True
                 mPaar.Latte2.KalLatte = AKal
-                mPaar.Latte2.KalLatte.Used = False
                 mPaar.Latte2.KalUse = clsZWIRNKalLatte.enuKalUse.Manuell
             Else
                 AErrCol.AddString("Es steht keine Kalibrierung für die Latte " & mPaar.Latte2.NrLatte & " zur Auswahl")

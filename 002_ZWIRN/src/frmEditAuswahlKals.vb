@@ -180,6 +180,7 @@ Public Class frmEditAuswahlKals
                 If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
                     KalsToView()
                 End If
+                frm.Dispose()
             Else
                 MsgBox("Erst Lattenpaar auswählen")
             End If

@@ -27,8 +27,9 @@ Public Class frmEditPrg
 
         ' Checks and saving run only after OK. Cancel, the title-bar close button and any other
         ' close skip them. Setting e.Cancel keeps the dialog open so the user can correct the
-        ' entry.
+        ' entry; the flag is cleared, so only the next OK checks again.
         If mflgOK = True Then
+            mflgOK = False
             If Directory.Exists(txtDirProjekte.Text) = False Then
                 MsgBox("Ungültiger Pfad für Verfahrensdateien")
                 e.Cancel = True
@@ -128,7 +129,7 @@ Public Class frmEditPrg
         cmdFileLiSchlTab.Enabled = mEdit
         chkUseSchlDB.Enabled = mEdit
         chkXX.Enabled = mEdit
-        cmdDirkals.Enabled = mEdit
+        cmdDirkals.Enabled = mEdit And Not chkUseSchlDB.Checked
         cbLaender.Enabled = mEdit
 
         LaenderToCb()

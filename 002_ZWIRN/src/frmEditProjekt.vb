@@ -614,7 +614,7 @@ Err_Cmd:
         Dim restY As Integer
 
         ' Centres panFrame in the client area with at least the margin on each side. With client
-        ' width 1000, panel 810 and margin 10, restX = 170 and startX = 85. If the panel does not
+        ' width 1000, panel 810 and margin 10, restX = 170 and startX = 95. If the panel does not
         ' fit, it is pinned at the margin. CInt rounds halves to even, so restX 5 gives 2.
         restX = ClientSize.Width - (panFrame.Width + 2 * mAbstYMin)
         restY = ClientSize.Height - (panFrame.Height + 2 * mAbstXMin)
@@ -623,14 +623,14 @@ Err_Cmd:
         Dim startY As Integer
 
         If restX > 0 Then
-            startX = CInt(restX / 2)
+            startX = mAbstYMin + CInt(restX / 2)
         Else
             startX = mAbstYMin
         End If
         xl = startX - panFrame.Left
 
         If restY > 0 Then
-            startY = CInt(restY / 2)
+            startY = mAbstXMin + CInt(restY / 2)
         Else
             startY = mAbstXMin
         End If

@@ -127,8 +127,8 @@ Public Class frmViewLResult
                     End If
                     ' Non-Trigo sections average forward and backward: (Hin.dhV - Rueck.dhV) / 2.
                     ' Example: 1.20010 and -1.19990 give (1.20010 + 1.19990) / 2 = 1.20000. Trigo
-                    ' sections use the forward value only.
-                    If lStation.Genau <> cNivEnum.eStNivVerfahren.Trigo Then
+                    ' sections and sections without backward run use the forward value only.
+                    If lStation.Genau <> cNivEnum.eStNivVerfahren.Trigo AndAlso lStation.Rueck IsNot Nothing Then
                         ldhKorr = (lStation.Hin.dhV - lStation.Rueck.dhV) / 2
                     Else
                         ldhKorr = lStation.Hin.dhV
@@ -327,15 +327,15 @@ Public Class frmViewLResult
         Dim lStr As clsZWIRNHRStrecke
         Dim lc As Integer
         Dim lKey As String
-        Dim ldhKorr As Integer
+        Dim ldhKorr As Double
         For lc = 0 To mHRStrecken.Count - 1
             lStr = mHRStrecken.Item(lc)
-            If lStr.Genau <> cNivEnum.eStNivVerfahren.Trigo Then
+            If lStr.Genau <> cNivEnum.eStNivVerfahren.Trigo AndAlso lStr.Rueck IsNot Nothing Then
                 ldhKorr = (lStr.Hin.dhV - lStr.Rueck.dhV) / 2
             Else
                 ldhKorr = lStr.Hin.dhV
             End If
-            lKey = Format2(Math.Abs(ldhKorr), "00000000") & "_" & _
+            lKey = Format2(Math.Abs(ldhKorr) * 1000, "00000000") & "_" & _
                    Format2(lc, "00000")
             mSortStr.Add(lKey, lStr)
         Next lc

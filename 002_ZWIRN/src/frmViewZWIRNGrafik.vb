@@ -115,6 +115,8 @@ Public Class FrmViewZWIRNGrafik
             x2 = (x0 + x1) / 2
             graph.DrawString(pStrecke.LinieS, myFont, Brushes.Red, y2, x2, myfStr)
         End If
+        myFont.Dispose()
+        myfStr.Dispose()
     End Sub
 
     ''' <summary>
@@ -189,6 +191,7 @@ Public Class FrmViewZWIRNGrafik
             myFrm.PunktInfo = myPunkt
             AddHandler myFrm.ViewGrafikEvent, AddressOf OnViewGrafikEvent
             myFrm.ShowDialog()
+            myFrm.Dispose()
         Else
             MsgBox("Keinen Punkt innerhalb Suchradius von 10 Pixel gefunden")
         End If
@@ -387,6 +390,7 @@ L0:
             myFrm.Strecke = myStrecke
             AddHandler myFrm.ViewGrafikEvent, AddressOf OnViewGrafikEvent
             myFrm.ShowDialog()
+            myFrm.Dispose()
         Else
             MsgBox("Keine Strecke im Radius von 10 Pixel gefunden")
         End If
@@ -406,6 +410,7 @@ L0:
             myFrm.Strecken = myStrecken
             AddHandler myFrm.ViewGrafikEvent, AddressOf OnViewGrafikEvent
             myFrm.ShowDialog()
+            myFrm.Dispose()
         Else
             MsgBox("Keine Strecke im Radius von 10 Pixel gefunden")
         End If
@@ -482,6 +487,7 @@ L0:
             mAktNrLinie = myFrm.Wert
             Me.MarkerLinieByNr(mAktNrLinie, OptView)
         End If
+        myFrm.Dispose()
     End Sub
 
     Public Sub MarkerLinieByNr(ByVal NrLinie As String, ByVal rOpt As clsOptGrafik)

@@ -1721,7 +1721,7 @@ Fehlerbehandlung:
   ''' and derives the kilometre standard deviation Ss. Only runs with hr = 2 count towards any
   ''' counter or sum.
   ''' </summary>
-  Private Function MakeProtGenau(ByVal IdxKorrStand As Integer, ByVal B As Boolean) As clsErrCol
+  Private Function MakeProtGenau(ByVal IdxKorrStand As Integer, ByVal bereinigt As Boolean) As clsErrCol
     Dim i As Integer
     Dim ss As Double, dd As Double, ff, ff2, ss1, nn, n4 As Double
     Dim n1, n2, n3 As Long
@@ -1735,8 +1735,8 @@ Fehlerbehandlung:
 
     Clear()
     Dim lv As NivDatenLib.clsZWIRNHRStrecken
-    ' B selects both the list (LV or HRStrecken) and the page title.
-    If B Then
+    ' bereinigt selects both the list (LV or HRStrecken) and the page title.
+    If bereinigt Then
       lv = mPrj.LV
       protGen = CreateProtZWIRNKopf("Genauigkeitsbetrachtung (bereinigt)", True)
     Else

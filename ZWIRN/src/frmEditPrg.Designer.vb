@@ -28,7 +28,7 @@ Partial Class frmEditPrg
         Me.FileDiaOpen = New System.Windows.Forms.OpenFileDialog()
         Me.FolderDia = New System.Windows.Forms.FolderBrowserDialog()
         Me.TabSonstiges = New System.Windows.Forms.TabPage()
-        Me.chkXX = New System.Windows.Forms.CheckBox()
+        Me.chkDHHN = New System.Windows.Forms.CheckBox()
         Me.txtEditor = New System.Windows.Forms.TextBox()
         Me.cmdFileEditor = New System.Windows.Forms.Button()
         Me.Label4 = New System.Windows.Forms.Label()
@@ -84,7 +84,7 @@ Partial Class frmEditPrg
         '
         'TabSonstiges
         '
-        Me.TabSonstiges.Controls.Add(Me.chkXX)
+        Me.TabSonstiges.Controls.Add(Me.chkDHHN)
         Me.TabSonstiges.Controls.Add(Me.txtEditor)
         Me.TabSonstiges.Controls.Add(Me.cmdFileEditor)
         Me.TabSonstiges.Controls.Add(Me.Label4)
@@ -97,14 +97,14 @@ Partial Class frmEditPrg
         Me.TabSonstiges.Text = "Sonstiges"
         Me.TabSonstiges.UseVisualStyleBackColor = True
         '
-        'chkXX
+        'chkDHHN
         '
-        Me.chkXX.Location = New System.Drawing.Point(16, 98)
-        Me.chkXX.Name = "chkXX"
-        Me.chkXX.Size = New System.Drawing.Size(199, 37)
-        Me.chkXX.TabIndex = 19
-        Me.chkXX.Text = "Linienbezeichnung gemäß DHHN"
-        Me.chkXX.UseVisualStyleBackColor = True
+        Me.chkDHHN.Location = New System.Drawing.Point(16, 98)
+        Me.chkDHHN.Name = "chkDHHN"
+        Me.chkDHHN.Size = New System.Drawing.Size(199, 37)
+        Me.chkDHHN.TabIndex = 19
+        Me.chkDHHN.Text = "Linienbezeichnung gemäß DHHN"
+        Me.chkDHHN.UseVisualStyleBackColor = True
         '
         'txtEditor
         '
@@ -370,7 +370,7 @@ Partial Class frmEditPrg
     Friend WithEvents FileDiaOpen As System.Windows.Forms.OpenFileDialog
     Friend WithEvents FolderDia As System.Windows.Forms.FolderBrowserDialog
     Friend WithEvents TabSonstiges As System.Windows.Forms.TabPage
-    Friend WithEvents chkXX As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDHHN As System.Windows.Forms.CheckBox
     Friend WithEvents txtEditor As System.Windows.Forms.TextBox
     Friend WithEvents cmdFileEditor As System.Windows.Forms.Button
     Friend WithEvents Label4 As System.Windows.Forms.Label

@@ -87,7 +87,7 @@ Public Class frmEditPrg
             gOptPrg.FileSchltab = txtFileSchlTab.Text
             gOptPrg.FileLiSchl = txtFileLiSchlTab.Text
             gOptPrg.FileEditor = txtEditor.Text
-            gOptPrg.IsDHHN = chkXX.Checked
+            gOptPrg.IsDHHN = chkDHHN.Checked
             gOptPrg.UseSchlDB = chkUseSchlDB.Checked
 
             Dim index As Integer = cbLaender.SelectedIndex
@@ -109,7 +109,7 @@ Public Class frmEditPrg
         txtFileSchlTab.Text = gOptPrg.FileSchltab
         txtFileLiSchlTab.Text = gOptPrg.FileLiSchl
         txtEditor.Text = gOptPrg.FileEditor
-        chkXX.Checked = gOptPrg.IsDHHN
+        chkDHHN.Checked = gOptPrg.IsDHHN
         ' Raises CheckedChanged only when the stored value is True, which switches the label and
         ' the calibration-folder controls.
         chkUseSchlDB.Checked = gOptPrg.UseSchlDB
@@ -128,7 +128,7 @@ Public Class frmEditPrg
         cmdFileSchlTab.Enabled = mEdit
         cmdFileLiSchlTab.Enabled = mEdit
         chkUseSchlDB.Enabled = mEdit
-        chkXX.Enabled = mEdit
+        chkDHHN.Enabled = mEdit
         cmdDirkals.Enabled = mEdit And Not chkUseSchlDB.Checked
         cbLaender.Enabled = mEdit
 
@@ -238,7 +238,7 @@ Public Class frmEditPrg
 
     End Sub
 
-    Private Sub cmdFileEditor_Click_1(sender As Object, e As EventArgs) Handles cmdFileEditor.Click
+    Private Sub CmdFileEditor_Click(sender As Object, e As EventArgs) Handles cmdFileEditor.Click
 
         FileDiaOpen.Filter = "Editierprogramme (*.exe)|*.exe*|Alle Dateien (*.*)|*.*"
         FileDiaOpen.FileName = "*.exe"

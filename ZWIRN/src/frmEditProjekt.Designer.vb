@@ -72,7 +72,7 @@ Partial Class frmEditProjekt
         Me.FileDiaOpen = New System.Windows.Forms.OpenFileDialog()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.panFrame = New System.Windows.Forms.Panel()
-        Me.lblXX = New System.Windows.Forms.Label()
+        Me.lblDHHN = New System.Windows.Forms.Label()
         Me.Label10 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.grpOptions.SuspendLayout()
@@ -585,7 +585,7 @@ Partial Class frmEditProjekt
         '
         'panFrame
         '
-        Me.panFrame.Controls.Add(Me.lblXX)
+        Me.panFrame.Controls.Add(Me.lblDHHN)
         Me.panFrame.Controls.Add(Me.Label10)
         Me.panFrame.Controls.Add(Me.Label6)
         Me.panFrame.Controls.Add(Me.grpProjekt)
@@ -596,17 +596,17 @@ Partial Class frmEditProjekt
         Me.panFrame.Size = New System.Drawing.Size(810, 474)
         Me.panFrame.TabIndex = 3
         '
-        'lblXX
+        'lblDHHN
         '
-        Me.lblXX.AutoSize = True
-        Me.lblXX.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblXX.ForeColor = System.Drawing.Color.Red
-        Me.lblXX.Location = New System.Drawing.Point(422, 16)
-        Me.lblXX.Name = "lblXX"
-        Me.lblXX.Size = New System.Drawing.Size(62, 16)
-        Me.lblXX.TabIndex = 20
-        Me.lblXX.Text = "(DHHN)"
-        Me.lblXX.Visible = False
+        Me.lblDHHN.AutoSize = True
+        Me.lblDHHN.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblDHHN.ForeColor = System.Drawing.Color.Red
+        Me.lblDHHN.Location = New System.Drawing.Point(422, 16)
+        Me.lblDHHN.Name = "lblDHHN"
+        Me.lblDHHN.Size = New System.Drawing.Size(62, 16)
+        Me.lblDHHN.TabIndex = 20
+        Me.lblDHHN.Text = "(DHHN)"
+        Me.lblDHHN.Visible = False
         '
         'Label10
         '
@@ -696,7 +696,7 @@ Partial Class frmEditProjekt
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents panFrame As System.Windows.Forms.Panel
     Friend WithEvents chkProtHeader As System.Windows.Forms.CheckBox
-    Friend WithEvents lblXX As Label
+    Friend WithEvents lblDHHN As Label
     Friend WithEvents Label10 As Label
     Friend WithEvents Label6 As Label
 End Class

@@ -30,7 +30,7 @@ Public Class frmEditProjekt
 
     Private Sub ShowDaten()
 
-        lblXX.Visible = gOptPrg.IsDHHN
+        lblDHHN.Visible = gOptPrg.IsDHHN
 
         FillcbKorrSt()
         FillcbAuftraggeber()

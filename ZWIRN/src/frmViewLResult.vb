@@ -69,7 +69,7 @@ Public Class frmViewLResult
     ''' added in the same order as the columns. An empty list shows only the headers and "0
     ''' Strecken".
     ''' </summary>
-    Private Sub HRStreckenToView(ByVal pi As SortedList)
+    Private Sub HRStreckenToView(ByVal pStrecken As SortedList)
         With viewStrecken
             .Clear()
             .View = View.Details
@@ -95,30 +95,30 @@ Public Class frmViewLResult
 
 
             Dim lc As Long
-            If pi.Count > 0 Then
-                Dim lStation As clsZWIRNHRStrecke
+            If pStrecken.Count > 0 Then
+                Dim lStrecke As clsZWIRNHRStrecke
                 Dim litem As ListViewItem
                 Dim ldhKorr As Double
                 Dim lWeg10 As Integer
-                For lc = 0 To pi.Count - 1
-                    lStation = pi.GetByIndex(lc)
+                For lc = 0 To pStrecken.Count - 1
+                    lStrecke = pStrecken.GetByIndex(lc)
                     ' The hidden Key column holds the zero-based position in the current sort
                     ' order, and Lfd.Nr. shows the same position plus one.
                     litem = New ListViewItem(lc.ToString)
                     litem.SubItems.Add(Format2(lc + 1, "#####0"))
-                    litem.SubItems.Add(lStation.AP)
-                    litem.SubItems.Add(lStation.EP)
-                    litem.SubItems.Add(Format2(lStation.Hin.Dh, "####0.00000"))
-                    litem.SubItems.Add(Format2(lStation.Hin.Verb.Temp, "#0.0000000"))
-                    litem.SubItems.Add(Format2(lStation.Hin.Verb.MittLatte12, "#0.0000000"))
-                    litem.SubItems.Add(Format2(lStation.Hin.Weg, "###0"))
+                    litem.SubItems.Add(lStrecke.AP)
+                    litem.SubItems.Add(lStrecke.EP)
+                    litem.SubItems.Add(Format2(lStrecke.Hin.Dh, "####0.00000"))
+                    litem.SubItems.Add(Format2(lStrecke.Hin.Verb.Temp, "#0.0000000"))
+                    litem.SubItems.Add(Format2(lStrecke.Hin.Verb.MittLatte12, "#0.0000000"))
+                    litem.SubItems.Add(Format2(lStrecke.Hin.Weg, "###0"))
                     ' With no backward run, four empty cells keep the last two values under their
                     ' own headers.
-                    If lStation.Rueck IsNot Nothing Then
-                        litem.SubItems.Add(Format2(lStation.Rueck.Dh, "####0.00000"))
-                        litem.SubItems.Add(Format2(lStation.Rueck.Verb.Temp, "#0.0000000"))
-                        litem.SubItems.Add(Format2(lStation.Rueck.Verb.MittLatte12, "#0.0000000"))
-                        litem.SubItems.Add(Format2(lStation.Rueck.Weg, "###0"))
+                    If lStrecke.Rueck IsNot Nothing Then
+                        litem.SubItems.Add(Format2(lStrecke.Rueck.Dh, "####0.00000"))
+                        litem.SubItems.Add(Format2(lStrecke.Rueck.Verb.Temp, "#0.0000000"))
+                        litem.SubItems.Add(Format2(lStrecke.Rueck.Verb.MittLatte12, "#0.0000000"))
+                        litem.SubItems.Add(Format2(lStrecke.Rueck.Weg, "###0"))
                     Else
                         litem.SubItems.Add("")
                         litem.SubItems.Add("")
@@ -128,23 +128,23 @@ Public Class frmViewLResult
                     ' Non-Trigo sections average forward and backward: (Hin.dhV - Rueck.dhV) / 2.
                     ' Example: 1.20010 and -1.19990 give (1.20010 + 1.19990) / 2 = 1.20000. Trigo
                     ' sections and sections without backward run use the forward value only.
-                    If lStation.Genau <> cNivEnum.eStNivVerfahren.Trigo AndAlso lStation.Rueck IsNot Nothing Then
-                        ldhKorr = (lStation.Hin.dhV - lStation.Rueck.dhV) / 2
+                    If lStrecke.Genau <> cNivEnum.eStNivVerfahren.Trigo AndAlso lStrecke.Rueck IsNot Nothing Then
+                        ldhKorr = (lStrecke.Hin.dhV - lStrecke.Rueck.dhV) / 2
                     Else
-                        ldhKorr = lStation.Hin.dhV
+                        ldhKorr = lStrecke.Hin.dhV
                     End If
                     ' Assigning to Integer rounds half to even, so a Weg of 125 gives 12 and a Weg
                     ' of 135 gives 14.
-                    lWeg10 = lStation.Weg / 10
+                    lWeg10 = lStrecke.Weg / 10
                     litem.SubItems.Add(Format2(ldhKorr, "##0.00000"))
                     litem.SubItems.Add(Format2(lWeg10, "###0"))
                     ' The Tag keeps the section itself, so a click finds the right one whatever
                     ' the sort order.
-                    litem.Tag = lStation
+                    litem.Tag = lStrecke
                     .Items.Add(litem)
                 Next
             End If
-            statAnzStrecken.Text = pi.Count.ToString & " Strecken"
+            statAnzStrecken.Text = pStrecken.Count.ToString & " Strecken"
         End With
     End Sub
 

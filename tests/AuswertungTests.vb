@@ -90,7 +90,7 @@ Public Class AuswertungTests
 
     <Fact>
     Public Sub Testberechnung()
-        Dim prj As ClsZWIRNDoc = Beispiel.NeuesVerfahren(8 + 16 + 1)
+        Dim prj As ClsZWIRNDoc = Beispiel.NeuesVerfahren(ClsZWIRNDoc.Work.TestBerechnung Or ClsZWIRNDoc.Work.TestPrjKorr Or ClsZWIRNDoc.Work.TestPrjSP)
         prj.IdxOrdFehlergrenze = 3
         Assert.Null(prj.Auswerten())
         Dim prot As String = File.ReadAllText(prj.FileProtokoll)
@@ -150,7 +150,7 @@ Public Class AuswertungTests
 
     <Fact>
     Public Sub ManuelleKalibrierdatenauswahl()
-        Dim prj As ClsZWIRNDoc = Beispiel.NeuesVerfahren(16 + 4)
+        Dim prj As ClsZWIRNDoc = Beispiel.NeuesVerfahren(ClsZWIRNDoc.Work.TestPrjKorr Or ClsZWIRNDoc.Work.KalManuell)
         prj.IdxKorrStand = prj.KorrStaende.FindIndex(Function(k) k.Kenn = "M")
         Assert.Null(prj.LoadDaten())
         Dim paar As clsZWIRNKalPaar = CType(prj.LattenUsed("1"), clsZWIRNKalPaar)

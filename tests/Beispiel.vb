@@ -9,7 +9,7 @@ Imports ZWIRN
 ''' calibrations, and a new project made from its raw data file.
 ''' </summary>
 Public Module Beispiel
-    Public Function NeuesVerfahren(Optional ByVal workModus As Integer = 16 + 1 + 32) As ClsZWIRNDoc
+    Public Function NeuesVerfahren(Optional ByVal workModus As Integer = ClsZWIRNDoc.Work.TestPrjKorr Or ClsZWIRNDoc.Work.TestPrjSP Or ClsZWIRNDoc.Work.Punktdaten) As ClsZWIRNDoc
         Dim ziel As String = Path.Combine(Path.GetTempPath(), "zwirn_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(ziel, "kal"))
         Dim quelle As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "beispiel")

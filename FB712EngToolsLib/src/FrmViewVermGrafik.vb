@@ -12,7 +12,7 @@ Public Class FrmViewVermGrafik
     ''' <summary>
     ''' View bit of mViews: 4 shows the point keys.
     ''' </summary>
-    Private Const VIEW_PKZ As Integer = 4
+    Protected Const VIEW_PKZ As Integer = 4
 
     Private mPrj As Object = Nothing
     Private mWithData As Boolean = False

@@ -590,7 +590,7 @@ Public Class ClsZWIRNDoc
         If WorkModus And Work.SortLINIV Then liste = liste.OrderBy(Function(s) s.AP & s.EP)
         Dim zeilen As New clsErrCol
         For Each s As clsZWIRNHRStrecke In liste
-            Dim trigo As Boolean = (s.Hin.Hd.Genau = 8)
+            Dim trigo As Boolean = (s.Hin.Hd.Genau = cNivEnum.eStNivVerfahren.Trigo)
             Dim bak As Long = CType(If(trigo, s.Hin.dhV, (s.Hin.dhV - s.Rueck.dhV) / 2) * 100000, Long)
             Dim ws As String = ""
             If Not trigo Then ws = If(Math.Abs(CType(s.DiffDh, Integer)) >= 100, "***", Format2(CType(s.DiffDh, Integer), "##0"))

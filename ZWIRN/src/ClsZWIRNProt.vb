@@ -288,7 +288,7 @@ Public Class ClsZWIRNProt
         Mid(zl3, pH + 5) = Format2(s.Hin.Verb.Temp, "#0.0000000")
         ' With Genau 8 no back-run value is printed in this block, and bak below uses the forward
         ' run alone.
-        If St <> 8 Then
+        If St <> cNivEnum.eStNivVerfahren.Trigo Then
           Mid(zl3, pR + 5) = Format2(s.Rueck.Verb.Temp, "#0.0000000")
         End If
 
@@ -297,7 +297,7 @@ Public Class ClsZWIRNProt
         s0 = 2
         Mid(zl3, pB) = "dLM Korr."
         Mid(zl3, pH + 5) = Format2(s.Hin.Verb.DurchLatte, "#0.0000000")
-        If St <> 8 Then
+        If St <> cNivEnum.eStNivVerfahren.Trigo Then
           Mid(zl3, pR + 5) = Format2(s.Rueck.Verb.DurchLatte, "#0.0000000")
         End If
 
@@ -308,7 +308,7 @@ Public Class ClsZWIRNProt
         Mid(zl3, pH + 5) = Format2(s.Hin.Verb.Temp, "#0.0000000")
         Mid(zl4, pB) = "dLM Korr."
         Mid(zl4, pH + 5) = Format2(s.Hin.Verb.DurchLatte, "#0.0000000")
-        If St <> 8 Then
+        If St <> cNivEnum.eStNivVerfahren.Trigo Then
           Mid(zl3, pR + 5) = Format2(s.Rueck.Verb.Temp, "#0.0000000")
           Mid(zl4, pR + 5) = Format2(s.Rueck.Verb.DurchLatte, "#0.0000000")
         End If
@@ -318,7 +318,7 @@ Public Class ClsZWIRNProt
         s0 = 2
         Mid(zl3, pB) = "mLM Korr."
         Mid(zl3, pH + 5) = Format2(s.Hin.Verb.MittLatte12, "#0.0000000")
-        If St <> 8 Then
+        If St <> cNivEnum.eStNivVerfahren.Trigo Then
           Mid(zl3, pR + 5) = Format2(s.Rueck.Verb.MittLatte12, "#0.0000000")
         End If
 
@@ -329,7 +329,7 @@ Public Class ClsZWIRNProt
         Mid(zl3, pH + 5) = Format2(s.Hin.Verb.Temp, "#0.0000000")
         Mid(zl4, pB) = "mLM Korr."
         Mid(zl4, pH + 5) = Format2(s.Hin.Verb.MittLatte12, "#0.0000000")
-        If St <> 8 Then
+        If St <> cNivEnum.eStNivVerfahren.Trigo Then
           Mid(zl3, pR + 5) = Format2(s.Rueck.Verb.Temp, "#0.0000000")
           Mid(zl4, pR + 5) = Format2(s.Rueck.Verb.MittLatte12, "#0.0000000")
         End If
@@ -339,7 +339,7 @@ Public Class ClsZWIRNProt
         s0 = 2
         Mid(zl3, pB) = "TStr Korr."
         Mid(zl3, pH + 5) = Format2(s.Hin.Verb.TStrich12, "#0.0000000")
-        If St <> 8 Then
+        If St <> cNivEnum.eStNivVerfahren.Trigo Then
           Mid(zl3, pR + 5) = Format2(s.Rueck.Verb.TStrich12, "#0.0000000")
         End If
 
@@ -350,13 +350,13 @@ Public Class ClsZWIRNProt
         Mid(zl3, pH + 5) = Format2(s.Hin.Verb.Temp, "#0.0000000")
         Mid(zl4, pB) = "TStrich Korr."
         Mid(zl4, pH + 5) = Format2(s.Hin.Verb.TStrich12, "#0.0000000")
-        If St <> 8 Then
+        If St <> cNivEnum.eStNivVerfahren.Trigo Then
           Mid(zl3, pR + 5) = Format2(s.Rueck.Verb.Temp, "#0.0000000")
           Mid(zl4, pR + 5) = Format2(s.Rueck.Verb.TStrich12, "#0.0000000")
         End If
     End Select
 
-    If St <> 8 Then
+    If St <> cNivEnum.eStNivVerfahren.Trigo Then
       ' bak is the mean of the forward run and the negated back run, in 1/100 mm. Example: Hin.dhV
       ' = 1.23456 and Rueck.dhV = -1.23450 give (2.46906 / 2) · 100000 = 123453.
       bak = CType((((s.Hin.dhV - s.Rueck.dhV) / 2) * 100000), Long)
@@ -376,7 +376,7 @@ Public Class ClsZWIRNProt
       Mid(zl5, Mr + 19) = Mid(s.EP, 6, 5)
       Mid(zl5, (Mr + 62)) = "Messart: " & s.Hin.Hd.Art_Msg
       rProt.AddString(zl5)
-      If St <> 8 Then
+      If St <> cNivEnum.eStNivVerfahren.Trigo Then
         ' The WS header cell gets "*" when DiffDh lies outside ErlDiffdHU..ErlDiffdHO. The K
         ' header cell gets "*" when the run's correction state differs from the chosen one.
         If s.DiffDh < s.ErlDiffdHU Or s.DiffDh > s.ErlDiffdHO Then Mid(zl, (pE + 4)) = "*"
@@ -388,7 +388,7 @@ Public Class ClsZWIRNProt
       'Messwerte
       Mid(zl2, pH + 2) = Format2(s.Hin.Dh, "####0.00000")
       Mid(zl2, pC1 + 2) = Format2(s.Hin.Weg, "###0")
-      If St <> 8 Then
+      If St <> cNivEnum.eStNivVerfahren.Trigo Then
         Mid(zl2, (pR + 2)) = Format2(s.Rueck.Dh, "####0.00000")
         Mid(zl2, (pC2 + 2)) = Format2(s.Rueck.Weg, "###0")
       End If
@@ -427,7 +427,7 @@ Public Class ClsZWIRNProt
       Mid(zl2, (pC1 + 7)) = Format2(Mi, "##0") & " [10 m]"
       Mid(zl2, (pD + 2)) = CStr(mPrj.KorrStaende(s.IdxKorrStand).Kenn)
 
-      If St <> 8 Then
+      If St <> cNivEnum.eStNivVerfahren.Trigo Then
         Dim tmp2 As Integer = CType(s.DiffDh, Integer)
         'check Difdh in Grenzen und ggf. *** eintragen
         If (Math.Abs(tmp2) >= 100) Then
@@ -854,7 +854,7 @@ Public Class ClsZWIRNProt
     If rHRStrecke.hr = 2 Then
       Mid(s, (Ri + 2)) = NivDatenLib.clsNivSchlTab.GetGenau(rHRStrecke.Rueck.Genau)
 
-    ElseIf rHRStrecke.Hin.Genau <> 8 Then
+    ElseIf rHRStrecke.Hin.Genau <> cNivEnum.eStNivVerfahren.Trigo Then
       Mid(s, (Ri + 2 + 7)) = "*** fehlt ***"
     End If
     Mid(s, Di) = "!"
@@ -936,12 +936,12 @@ Public Class ClsZWIRNProt
     s = New String(" "c, Zl)
     Mid(s, Ze) = "Temperaturkorrektionen (m)"
     Mid(s, Hi) = "!"
-    ' The value 9.99999999 leaves the cell blank, and every correction row below treats it the
+    ' NICHT_BESTIMMT leaves the cell blank, and every correction row below treats it the
     ' same way.
-    If rHRStrecke.Hin.Verb.Temp <> 9.99999999 Then
+    If rHRStrecke.Hin.Verb.Temp <> clsZWIRNVerb.NICHT_BESTIMMT Then
       Mid(s, (Hi + 10)) = Format2(rHRStrecke.Hin.Verb.Temp, "#0.0000000")
     End If
-    If rHRStrecke.hr = 2 AndAlso rHRStrecke.Rueck.Verb.Temp <> 9.99999999 Then
+    If rHRStrecke.hr = 2 AndAlso rHRStrecke.Rueck.Verb.Temp <> clsZWIRNVerb.NICHT_BESTIMMT Then
       Mid(s, (Ri + 10)) = Format2(rHRStrecke.Rueck.Verb.Temp, "#0.0000000")
     End If
     Mid(s, (Ri)) = "!"
@@ -952,10 +952,10 @@ Public Class ClsZWIRNProt
     s = New String(" "c, Zl)
     Mid(s, Ze) = "Durchschn. Lattenkorr. (m)"
     Mid(s, Hi) = "!"
-    If rHRStrecke.Hin.Verb.DurchLatte <> 9.99999999 Then
+    If rHRStrecke.Hin.Verb.DurchLatte <> clsZWIRNVerb.NICHT_BESTIMMT Then
       Mid(s, (Hi + 10)) = Format2(rHRStrecke.Hin.Verb.DurchLatte, "#0.0000000")
     End If
-    If rHRStrecke.hr = 2 AndAlso rHRStrecke.Rueck.Verb.DurchLatte <> 9.99999999 Then
+    If rHRStrecke.hr = 2 AndAlso rHRStrecke.Rueck.Verb.DurchLatte <> clsZWIRNVerb.NICHT_BESTIMMT Then
       Mid(s, (Ri + 10)) = Format2(rHRStrecke.Rueck.Verb.DurchLatte, "#0.0000000")
     End If
     Mid(s, (Ri)) = "!"
@@ -973,10 +973,10 @@ Public Class ClsZWIRNProt
     s = New String(" "c, Zl)
     Mid(s, Ze) = ("     ( kleine Teilung )")
     Mid(s, Hi) = "!"
-    If rHRStrecke.Hin.Verb.MittLatte1 <> 9.99999999 Then
+    If rHRStrecke.Hin.Verb.MittLatte1 <> clsZWIRNVerb.NICHT_BESTIMMT Then
       Mid(s, (Hi + 10)) = Format2(rHRStrecke.Hin.Verb.MittLatte1, "#0.0000000")
     End If
-    If rHRStrecke.hr = 2 AndAlso rHRStrecke.Rueck.Verb.MittLatte1 <> 9.99999999 Then
+    If rHRStrecke.hr = 2 AndAlso rHRStrecke.Rueck.Verb.MittLatte1 <> clsZWIRNVerb.NICHT_BESTIMMT Then
       Mid(s, (Ri + 10)) = Format2(rHRStrecke.Rueck.Verb.MittLatte1, "#0.0000000")
     End If
     Mid(s, (Ri)) = "!"
@@ -986,10 +986,10 @@ Public Class ClsZWIRNProt
     s = New String(" "c, Zl)
     Mid(s, Ze) = ("     ( grosse Teilung )")
     Mid(s, Hi) = "!"
-    If rHRStrecke.Hin.Verb.MittLatte2 <> 9.99999999 Then
+    If rHRStrecke.Hin.Verb.MittLatte2 <> clsZWIRNVerb.NICHT_BESTIMMT Then
       Mid(s, (Hi + 10)) = Format2(rHRStrecke.Hin.Verb.MittLatte2, "#0.0000000")
     End If
-    If rHRStrecke.hr = 2 AndAlso rHRStrecke.Rueck.Verb.MittLatte2 <> 9.99999999 Then
+    If rHRStrecke.hr = 2 AndAlso rHRStrecke.Rueck.Verb.MittLatte2 <> clsZWIRNVerb.NICHT_BESTIMMT Then
       Mid(s, (Ri + 10)) = Format2(rHRStrecke.Rueck.Verb.MittLatte2, "#0.0000000")
     End If
     Mid(s, (Ri)) = "!"
@@ -1007,10 +1007,10 @@ Public Class ClsZWIRNProt
     s = New String(" "c, Zl)
     Mid(s, Ze) = ("     ( kleine Teilung )")
     Mid(s, Hi) = "!"
-    If rHRStrecke.Hin.Verb.TStrich1 <> 9.99999999 Then
+    If rHRStrecke.Hin.Verb.TStrich1 <> clsZWIRNVerb.NICHT_BESTIMMT Then
       Mid(s, (Hi + 10)) = Format2(rHRStrecke.Hin.Verb.TStrich1, "#0.0000000")
     End If
-    If rHRStrecke.hr = 2 AndAlso rHRStrecke.Rueck.Verb.TStrich1 <> 9.99999999 Then
+    If rHRStrecke.hr = 2 AndAlso rHRStrecke.Rueck.Verb.TStrich1 <> clsZWIRNVerb.NICHT_BESTIMMT Then
       Mid(s, (Ri + 10)) = Format2(rHRStrecke.Rueck.Verb.TStrich1, "#0.0000000")
     End If
     Mid(s, (Ri)) = "!"
@@ -1020,10 +1020,10 @@ Public Class ClsZWIRNProt
     s = New String(" "c, Zl)
     Mid(s, Ze) = ("     ( grosse Teilung )")
     Mid(s, Hi) = "!"
-    If rHRStrecke.Hin.Verb.TStrich2 <> 9.99999999 Then
+    If rHRStrecke.Hin.Verb.TStrich2 <> clsZWIRNVerb.NICHT_BESTIMMT Then
       Mid(s, (Hi + 10)) = Format2(rHRStrecke.Hin.Verb.TStrich2, "#0.0000000")
     End If
-    If rHRStrecke.hr = 2 AndAlso rHRStrecke.Rueck.Verb.TStrich2 <> 9.99999999 Then
+    If rHRStrecke.hr = 2 AndAlso rHRStrecke.Rueck.Verb.TStrich2 <> clsZWIRNVerb.NICHT_BESTIMMT Then
       Mid(s, (Ri + 10)) = Format2(rHRStrecke.Rueck.Verb.TStrich2, "#0.0000000")
     End If
 
@@ -1468,7 +1468,7 @@ Fehlerbehandlung:
       mZ = mZ + 3
       ' A missing back run counts as unusable unless the forward Genau is 8. Exceeding the limit
       ' (gb) on its own does not add to unUseStrecke.
-      If mystrecke.Hin.Genau <> 8 And mystrecke.hr <> 2 Then
+      If mystrecke.Hin.Genau <> cNivEnum.eStNivVerfahren.Trigo And mystrecke.hr <> 2 Then
         st = New String(" "c, Zz)
         Mid(st, Hz) = "*** Rückmessung fehlt ***"
         protMittel.AddString(st)
@@ -1651,7 +1651,7 @@ Fehlerbehandlung:
       protMittel.AddString(st)
       protMittel.AddString(rst)
       mZ = mZ + 3
-      If mystrecke.Hin.Genau <> 8 And mystrecke.hr <> 2 Then
+      If mystrecke.Hin.Genau <> cNivEnum.eStNivVerfahren.Trigo And mystrecke.hr <> 2 Then
         st = New String(" "c, Zz)
         Mid(st, Hz) = "*** Rückmessung fehlt ***"
         protMittel.AddString(st)

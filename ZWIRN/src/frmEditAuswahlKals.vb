@@ -105,20 +105,19 @@ Public Class frmEditAuswahlKals
 
         Item.SubItems.Add(rPaar.Latte1.NrLatte)
         Dim vText As String
-        ' KalUse 0 means automatic, 1 manual and any other value no calibration.
-        If rPaar.Latte1.KalUse = 0 Then
+        If rPaar.Latte1.KalUse = clsZWIRNKalLatte.enuKalUse.Automatisch Then
             vText = "Auto"
-        ElseIf rPaar.Latte1.KalUse = 1 Then
+        ElseIf rPaar.Latte1.KalUse = clsZWIRNKalLatte.enuKalUse.Manuell Then
             vText = "Manuell"
         Else
             vText = "Keine"
         End If
         Item.SubItems.Add(vText)
-        If rPaar.Latte1.KalUse = 0 Then
+        If rPaar.Latte1.KalUse = clsZWIRNKalLatte.enuKalUse.Automatisch Then
             vText = "Auto"
-        ElseIf rPaar.Latte1.KalUse = 1 Then
+        ElseIf rPaar.Latte1.KalUse = clsZWIRNKalLatte.enuKalUse.Manuell Then
             ' In manual mode the date of the chosen calibration KalLatte is shown, so KalLatte
-            ' must be set whenever KalUse is 1.
+            ' must be set whenever KalUse is Manuell.
             vText = rPaar.Latte1.KalLatte.Datum
         Else
             vText = "entfällt"
@@ -128,17 +127,17 @@ Public Class frmEditAuswahlKals
 
         Item.SubItems.Add(rPaar.Latte2.NrLatte)
 
-        If rPaar.Latte2.KalUse = 0 Then
+        If rPaar.Latte2.KalUse = clsZWIRNKalLatte.enuKalUse.Automatisch Then
             vText = "Auto"
-        ElseIf rPaar.Latte2.KalUse = 1 Then
+        ElseIf rPaar.Latte2.KalUse = clsZWIRNKalLatte.enuKalUse.Manuell Then
             vText = "Manuell"
         Else
             vText = "Keine"
         End If
         Item.SubItems.Add(vText)
-        If rPaar.Latte2.KalUse = 0 Then
+        If rPaar.Latte2.KalUse = clsZWIRNKalLatte.enuKalUse.Automatisch Then
             vText = "Auto"
-        ElseIf rPaar.Latte2.KalUse = 1 Then
+        ElseIf rPaar.Latte2.KalUse = clsZWIRNKalLatte.enuKalUse.Manuell Then
             vText = rPaar.Latte2.KalLatte.Datum
         Else
             vText = "entfällt"
@@ -197,9 +196,9 @@ Public Class frmEditAuswahlKals
 
         For vCount = 0 To mLattenpaare.Count - 1
             vPaar = mLattenpaare.GetByIndex(vCount)
-            ' Value 2 is shown as "Keine"; the pairs are changed before OK or Cancel is pressed.
-            vPaar.Latte1.KalUse = 2
-            vPaar.Latte2.KalUse = 2
+            ' The pairs are changed before OK or Cancel is pressed.
+            vPaar.Latte1.KalUse = clsZWIRNKalLatte.enuKalUse.Keine
+            vPaar.Latte2.KalUse = clsZWIRNKalLatte.enuKalUse.Keine
 
         Next vCount
 
@@ -214,8 +213,8 @@ Public Class frmEditAuswahlKals
 
         For vCount = 0 To mLattenpaare.Count - 1
             vPaar = mLattenpaare.GetByIndex(vCount)
-            vPaar.Latte1.KalUse = 0
-            vPaar.Latte2.KalUse = 0
+            vPaar.Latte1.KalUse = clsZWIRNKalLatte.enuKalUse.Automatisch
+            vPaar.Latte2.KalUse = clsZWIRNKalLatte.enuKalUse.Automatisch
 
         Next vCount
 

@@ -49,55 +49,55 @@ Public Class frmEditProjekt
         ' This is cleared first, and its CheckedChanged handler re-enables the protocol boxes.
         ' They stay locked only if ProtModus is 511 below.
         chkProtAll.Checked = False
-        If (mPrj.ProtModus And 1) Then
+        If (mPrj.ProtModus And ClsZWIRNProt.PROT_EINZELSTRECKE) Then
             chkProtEinzel.Checked = True
         Else
             chkProtEinzel.Checked = False
         End If
 
-        If (mPrj.ProtModus And 2) Then
+        If (mPrj.ProtModus And ClsZWIRNProt.PROT_HINRUECKSTRECKE) Then
             chkProtHinRueck.Checked = True
         Else
             chkProtHinRueck.Checked = False
         End If
 
-        If (mPrj.ProtModus And 4) Then
+        If (mPrj.ProtModus And ClsZWIRNProt.PROT_FEHLER) Then
             chkProtFehler.Checked = True
         Else
             chkProtFehler.Checked = False
         End If
 
-        If (mPrj.ProtModus And 8) Then
+        If (mPrj.ProtModus And ClsZWIRNProt.PROT_KALIBRIERUNG) Then
             chkProtKal.Checked = True
         Else
             chkProtKal.Checked = False
         End If
 
-        If (mPrj.ProtModus And 16) Then
+        If (mPrj.ProtModus And ClsZWIRNProt.PROT_KORR) Then
             chkProtKorr.Checked = True
         Else
             chkProtKorr.Checked = False
         End If
 
-        If (mPrj.ProtModus And 32) Then
+        If (mPrj.ProtModus And ClsZWIRNProt.PROT_HP) Then
             chkProtHP.Checked = True
         Else
             chkProtHP.Checked = False
         End If
 
-        If (mPrj.ProtModus And 64) Then
+        If (mPrj.ProtModus And ClsZWIRNProt.PROT_LINIV) Then
             chkProtLINIV.Checked = True
         Else
             chkProtLINIV.Checked = False
         End If
 
-        If (mPrj.ProtModus And 128) Then
+        If (mPrj.ProtModus And ClsZWIRNProt.PROT_FEHLERVERB) Then
             chkProtFehlerVerb.Checked = True
         Else
             chkProtFehlerVerb.Checked = False
         End If
 
-        If (mPrj.ProtModus And 256) Then
+        If (mPrj.ProtModus And ClsZWIRNProt.PROT_HEADERDATEN) Then
             chkProtHeader.Checked = True
         Else
             chkProtHeader.Checked = False
@@ -117,21 +117,21 @@ Public Class frmEditProjekt
             chkProtFehlerVerb.Enabled = False
             chkProtHeader.Enabled = False
         End If
-        If (mPrj.WorkModus And 1) Then
+        If (mPrj.WorkModus And ClsZWIRNDoc.Work.TestPrjSP) Then
             chkWorkNIMEDA.Checked = True
         Else
             chkWorkNIMEDA.Checked = False
         End If
 
         'workPunktdaten
-        If (mPrj.WorkModus And 32) Then
+        If (mPrj.WorkModus And ClsZWIRNDoc.Work.Punktdaten) Then
             chkWorkPunktdaten.Checked = True
         Else
             chkWorkPunktdaten.Checked = False
         End If
 
         'manuelle Kalibrierdatenauswahl
-        If (mPrj.WorkModus And 4) Then
+        If (mPrj.WorkModus And ClsZWIRNDoc.Work.KalManuell) Then
             chkWorkkal.Checked = True
         Else
             chkWorkkal.Checked = False
@@ -146,7 +146,7 @@ Public Class frmEditProjekt
             OptFehler3.Checked = True
         End If
 
-        If (mPrj.WorkModus And 8) Then
+        If (mPrj.WorkModus And ClsZWIRNDoc.Work.TestBerechnung) Then
             chkWorkFehler.Checked = True
             Call SetTest(True)
         Else
@@ -157,11 +157,11 @@ Public Class frmEditProjekt
         ' Bit 2 is read only when bit 16 is set. Otherwise the hidden sort box keeps its previous
         ' state, and TakeValues still writes bit 2 from it. On first load the box is unchecked, so
         ' a stored bit 2 is cleared on save.
-        If (mPrj.WorkModus And 16) Then
+        If (mPrj.WorkModus And ClsZWIRNDoc.Work.TestPrjKorr) Then
             chkWorkLINIV.Checked = True
             chkWorkLINIVSort.Visible = True
 
-            If (mPrj.WorkModus And 2) Then
+            If (mPrj.WorkModus And ClsZWIRNDoc.Work.SortLINIV) Then
                 chkWorkLINIVSort.Checked = True
             Else
                 chkWorkLINIVSort.Checked = False
@@ -183,10 +183,10 @@ Public Class frmEditProjekt
             ' Or followed by Xor clears the bit whatever its state, while Xor alone would toggle
             ' it. For WorkModus 5 (bits 1 and 4), Or 8 gives 13 and Xor 8 gives 5 again, so the
             ' bit stays clear. Each option below is cleared the same way.
-            mPrj.WorkModus = (mPrj.WorkModus Or 8)
-            mPrj.WorkModus = (mPrj.WorkModus Xor 8)
+            mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.TestBerechnung)
+            mPrj.WorkModus = (mPrj.WorkModus Xor ClsZWIRNDoc.Work.TestBerechnung)
         Else
-            mPrj.WorkModus = (mPrj.WorkModus Or 8)
+            mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.TestBerechnung)
         End If
 
         If OptFehler1.Checked = True Then
@@ -199,65 +199,65 @@ Public Class frmEditProjekt
 
         'Optionen:
         If (chkProtEinzel.Checked = False) Then
-            mPrj.ProtModus = (mPrj.ProtModus Or 1)
-            mPrj.ProtModus = (mPrj.ProtModus Xor 1)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_EINZELSTRECKE)
+            mPrj.ProtModus = (mPrj.ProtModus Xor ClsZWIRNProt.PROT_EINZELSTRECKE)
         Else
-            mPrj.ProtModus = (mPrj.ProtModus Or 1)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_EINZELSTRECKE)
         End If
         If (chkProtFehler.Checked = False) Then
-            mPrj.ProtModus = (mPrj.ProtModus Or 4)
-            mPrj.ProtModus = (mPrj.ProtModus Xor 4)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_FEHLER)
+            mPrj.ProtModus = (mPrj.ProtModus Xor ClsZWIRNProt.PROT_FEHLER)
         Else
-            mPrj.ProtModus = (mPrj.ProtModus Or 4)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_FEHLER)
         End If
         If (chkProtFehlerVerb.Checked = False) Then
-            mPrj.ProtModus = (mPrj.ProtModus Or 128)
-            mPrj.ProtModus = (mPrj.ProtModus Xor 128)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_FEHLERVERB)
+            mPrj.ProtModus = (mPrj.ProtModus Xor ClsZWIRNProt.PROT_FEHLERVERB)
         Else
-            mPrj.ProtModus = (mPrj.ProtModus Or 128)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_FEHLERVERB)
         End If
         If (chkProtHinRueck.Checked = False) Then
-            mPrj.ProtModus = (mPrj.ProtModus Or 2)
-            mPrj.ProtModus = (mPrj.ProtModus Xor 2)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_HINRUECKSTRECKE)
+            mPrj.ProtModus = (mPrj.ProtModus Xor ClsZWIRNProt.PROT_HINRUECKSTRECKE)
         Else
-            mPrj.ProtModus = (mPrj.ProtModus Or 2)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_HINRUECKSTRECKE)
         End If
         If (chkProtHP.Checked = False) Then
-            mPrj.ProtModus = (mPrj.ProtModus Or 32)
-            mPrj.ProtModus = (mPrj.ProtModus Xor 32)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_HP)
+            mPrj.ProtModus = (mPrj.ProtModus Xor ClsZWIRNProt.PROT_HP)
         Else
-            mPrj.ProtModus = (mPrj.ProtModus Or 32)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_HP)
         End If
         If (chkProtKal.Checked = False) Then
-            mPrj.ProtModus = (mPrj.ProtModus Or 8)
-            mPrj.ProtModus = (mPrj.ProtModus Xor 8)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_KALIBRIERUNG)
+            mPrj.ProtModus = (mPrj.ProtModus Xor ClsZWIRNProt.PROT_KALIBRIERUNG)
         Else
-            mPrj.ProtModus = (mPrj.ProtModus Or 8)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_KALIBRIERUNG)
         End If
         If (chkProtKorr.Checked = False) Then
-            mPrj.ProtModus = (mPrj.ProtModus Or 16)
-            mPrj.ProtModus = (mPrj.ProtModus Xor 16)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_KORR)
+            mPrj.ProtModus = (mPrj.ProtModus Xor ClsZWIRNProt.PROT_KORR)
         Else
-            mPrj.ProtModus = (mPrj.ProtModus Or 16)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_KORR)
         End If
         If (chkProtLINIV.Checked = False) Then
-            mPrj.ProtModus = (mPrj.ProtModus Or 64)
-            mPrj.ProtModus = (mPrj.ProtModus Xor 64)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_LINIV)
+            mPrj.ProtModus = (mPrj.ProtModus Xor ClsZWIRNProt.PROT_LINIV)
         Else
-            mPrj.ProtModus = (mPrj.ProtModus Or 64)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_LINIV)
         End If
 
         If (chkProtHeader.Checked = False) Then
-            mPrj.ProtModus = (mPrj.ProtModus Or 256)
-            mPrj.ProtModus = (mPrj.ProtModus Xor 256)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_HEADERDATEN)
+            mPrj.ProtModus = (mPrj.ProtModus Xor ClsZWIRNProt.PROT_HEADERDATEN)
         Else
-            mPrj.ProtModus = (mPrj.ProtModus Or 256)
+            mPrj.ProtModus = (mPrj.ProtModus Or ClsZWIRNProt.PROT_HEADERDATEN)
         End If
 
         'manuelle Kalibrierdatenauswahl
         If (chkWorkkal.Checked = False) Then
-            mPrj.WorkModus = (mPrj.WorkModus Or 4)
-            mPrj.WorkModus = (mPrj.WorkModus Xor 4)
+            mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.KalManuell)
+            mPrj.WorkModus = (mPrj.WorkModus Xor ClsZWIRNDoc.Work.KalManuell)
 
             ' Switching manual calibration selection off also discards the calibration choice for
             ' both staves of every pair in LattenUsed, not only the flag.
@@ -267,42 +267,42 @@ Public Class frmEditProjekt
 
                 For i1 = 0 To mPrj.LattenUsed.Count - 1
                     pt = CType(mPrj.LattenUsed.GetByIndex(i1), clsZWIRNKalPaar)
-                    pt.Latte1.KalUse = 0
-                    pt.Latte2.KalUse = 0
+                    pt.Latte1.KalUse = clsZWIRNKalLatte.enuKalUse.Automatisch
+                    pt.Latte2.KalUse = clsZWIRNKalLatte.enuKalUse.Automatisch
 
                     pt.Latte1.KalLatte = Nothing
                     pt.Latte2.KalLatte = Nothing
                 Next
             End If
         Else
-            mPrj.WorkModus = (mPrj.WorkModus Or 4)
+            mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.KalManuell)
         End If
 
         'LINIV:
         If (chkWorkLINIV.Checked = False) Then
-            mPrj.WorkModus = (mPrj.WorkModus Or 16)
-            mPrj.WorkModus = (mPrj.WorkModus Xor 16)
+            mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.TestPrjKorr)
+            mPrj.WorkModus = (mPrj.WorkModus Xor ClsZWIRNDoc.Work.TestPrjKorr)
         Else
-            mPrj.WorkModus = (mPrj.WorkModus Or 16)
+            mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.TestPrjKorr)
         End If
 
         If (chkWorkLINIVSort.Checked = False) Then
-            mPrj.WorkModus = (mPrj.WorkModus Or 2)
-            mPrj.WorkModus = (mPrj.WorkModus Xor 2)
+            mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.SortLINIV)
+            mPrj.WorkModus = (mPrj.WorkModus Xor ClsZWIRNDoc.Work.SortLINIV)
         Else
-            mPrj.WorkModus = (mPrj.WorkModus Or 2)
+            mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.SortLINIV)
         End If
         If (chkWorkNIMEDA.Checked = False) Then
-            mPrj.WorkModus = (mPrj.WorkModus Or 1)
-            mPrj.WorkModus = (mPrj.WorkModus Xor 1)
+            mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.TestPrjSP)
+            mPrj.WorkModus = (mPrj.WorkModus Xor ClsZWIRNDoc.Work.TestPrjSP)
         Else
-            mPrj.WorkModus = (mPrj.WorkModus Or 1)
+            mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.TestPrjSP)
         End If
 
         'Punktdateien:
         Dim oldModePunkte As Boolean
 
-        If (mPrj.WorkModus And 32) Then
+        If (mPrj.WorkModus And ClsZWIRNDoc.Work.Punktdaten) Then
             oldModePunkte = True
         Else
             oldModePunkte = False
@@ -320,10 +320,10 @@ Public Class frmEditProjekt
         mPrj.FilePunktdaten = txtFilePunkte.Text
 
         If (chkWorkPunktdaten.Checked = False) Then
-            mPrj.WorkModus = (mPrj.WorkModus Or 32)
-            mPrj.WorkModus = (mPrj.WorkModus Xor 32)
+            mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.Punktdaten)
+            mPrj.WorkModus = (mPrj.WorkModus Xor ClsZWIRNDoc.Work.Punktdaten)
         Else
-            mPrj.WorkModus = (mPrj.WorkModus Or 32)
+            mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.Punktdaten)
         End If
 
         mPrj.SaveProjekt()
@@ -674,7 +674,7 @@ L_Exit:
     Private Sub ChkWorkPunktdaten_CheckedChanged(sender As Object, e As EventArgs) Handles chkWorkPunktdaten.CheckedChanged
         Dim oldWorkMode As Boolean = False
 
-        If (mPrj.WorkModus And 32) Then
+        If (mPrj.WorkModus And ClsZWIRNDoc.Work.Punktdaten) Then
             oldWorkMode = True
         End If
 
@@ -684,12 +684,12 @@ L_Exit:
         If chkWorkPunktdaten.Checked <> oldWorkMode Then
             If chkWorkPunktdaten.Checked Then
                 mPrj.FilePunktdaten = txtFilePunkte.Text
-                mPrj.WorkModus = (mPrj.WorkModus Or 32)
+                mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.Punktdaten)
 
                 Call TellToParent(8)
             Else
-                mPrj.WorkModus = (mPrj.WorkModus Or 32)
-                mPrj.WorkModus = (mPrj.WorkModus Xor 32)
+                mPrj.WorkModus = (mPrj.WorkModus Or ClsZWIRNDoc.Work.Punktdaten)
+                mPrj.WorkModus = (mPrj.WorkModus Xor ClsZWIRNDoc.Work.Punktdaten)
 
                 Call TellToParent(9)
             End If

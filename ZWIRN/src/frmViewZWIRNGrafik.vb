@@ -120,7 +120,7 @@ Public Class FrmViewZWIRNGrafik
     End Sub
 
     ''' <summary>
-    ''' Drawing hook of the base: the points (with their keys while view bit 4 of menViewPKZ is
+    ''' Drawing hook of the base: the points (with their keys while view bit VIEW_PKZ of menViewPKZ is
     ''' on), the runs, the line numbers and the highlights asked for in mViewsTemp.
     ''' </summary>
     Public Overrides Sub DrawDaten(ByVal g As Graphics, ByVal opt As clsOptGrafik)
@@ -138,7 +138,7 @@ Public Class FrmViewZWIRNGrafik
             Dim myFont As New Font("Arial", 7.0)
             For Each p As NivDatenLib.clsZWIRNPunkt In mPunkte.GetPunkte()
                 DrawSignatur2(g, p.YM, p.XM, Brushes.White, PenBlack, opt)
-                If IsView(4) Then g.DrawString(Mid(p.PKZ, 1, 10) & "/" & Mid(p.PKZ, 11, 1), myFont, Brushes.Black, CSng(p.YM * opt.MassY + 5), CSng(-p.XM * opt.MassX + 5))
+                If IsView(VIEW_PKZ) Then g.DrawString(Mid(p.PKZ, 1, 10) & "/" & Mid(p.PKZ, 11, 1), myFont, Brushes.Black, CSng(p.YM * opt.MassY + 5), CSng(-p.XM * opt.MassX + 5))
             Next
             If mViewsTemp And VIEWLAGETEMP_AKTPUNKT Then DrawLageAktPunkt(g, opt)
         End If
@@ -353,9 +353,9 @@ L0:
     Public Sub New()
         ' Dieser Aufruf ist für den Windows Form-Designer erforderlich.
         InitializeComponent()
-        Call SetView(4, True)
+        Call SetView(VIEW_PKZ, True)
         ' Turns on the sections flag to match menViewStrecken.Checked below.
-        Call SetMyView(mViewsZWIRN, 2 ^ 0, True)
+        Call SetMyView(mViewsZWIRN, VIEWZWIRN_STRECKEN, True)
         ConMen1.Items.Add(menSearchLinie)
         ' Indexes 3 and 4 select submenus of the inherited context menu. Adding menSearchLinie at
         ' the end does not shift them.

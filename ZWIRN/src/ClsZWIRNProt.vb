@@ -142,14 +142,13 @@ Public Class ClsZWIRNProt
     ' Clear() runs before the page is added to this object, as in every page builder of this
     ' class.
     Clear()
-    Dim jetzt As Date = Now     'für Korr_ zum Ausgabezeitpunkt
 
     protLiniv = CreateProtLINIVKopf("LINIV-Umsetzung")
 
     j = 11 'Zeilenzähler im Protokoll
     'Felder auswerten
     For i = 0 To mPrj.LV.Count - 1
-      mystrecke = CType(mPrj.LV(i), NivDatenLib.clsZWIRNHRStrecke)
+      mystrecke = mPrj.LV(i)
       If j > mAnzProtZeilen - 9 Then
         'Zeilenzähler zurücksetzen (60 Zeilen je Seite)
         j = 11
@@ -169,7 +168,7 @@ Public Class ClsZWIRNProt
     Next
 
     For i = 0 To mPrj.LV.Count - 1
-      mystrecke = CType(mPrj.LV(i), NivDatenLib.clsZWIRNHRStrecke)
+      mystrecke = mPrj.LV(i)
       If j > mAnzProtZeilen - 9 Then
         'Zeilenzähler zurücksetzen (60 Zeilen je Seite)
         j = 11
@@ -201,7 +200,6 @@ Public Class ClsZWIRNProt
   ''' </summary>
   Private Sub AddProtLINIVStrecke(ByVal s As NivDatenLib.clsZWIRNHRStrecke, ByVal rProt As FB712EngToolsLib.clsErrCol)
     Dim zl As String, zl1 As String, zl2 As String, zl3 As String, zl4 As String, zl5 As String 'Hilfsstrings
-    Dim arr As Integer = ZL_HOCH ' Arraygröße//entspricht einer Zeile im Protokoll
     Dim Mi, Mr As Integer
     Dim bak As Long
     Dim St As Integer
@@ -425,7 +423,7 @@ Public Class ClsZWIRNProt
       Mid(zl2, pH + 7) = Format2(bak, "#########0") & " [1/100 mm]"
       Mid(zl2, pC1 + 2) = "S ="
       Mid(zl2, (pC1 + 7)) = Format2(Mi, "##0") & " [10 m]"
-      Mid(zl2, (pD + 2)) = CStr(mPrj.KorrStaende(s.IdxKorrStand).Kenn)
+      Mid(zl2, (pD + 2)) = mPrj.KorrStaende(s.IdxKorrStand).Kenn
 
       If St <> cNivEnum.eStNivVerfahren.Trigo Then
         Dim tmp2 As Integer = CType(s.DiffDh, Integer)
@@ -472,7 +470,7 @@ Public Class ClsZWIRNProt
     If Not Kals Is Nothing Then
       If Kals.Count > 0 Then
         For i = 0 To Kals.Count - 1
-          klat = CType(Kals(i), clsKalLatte)
+          klat = Kals(i)
           If klat.Used Then
             ' A new header with a form feed starts before every second used staff, so each page
             ' holds two calibration blocks. Unused staffs are neither printed nor counted.
@@ -529,7 +527,7 @@ Public Class ClsZWIRNProt
         If i > 0 Then
           rProt.AddString(ControlChars.FormFeed)
         End If
-        mystrecke = CType(mPrj.HRStrecken(i), NivDatenLib.clsZWIRNHRStrecke)
+        mystrecke = mPrj.HRStrecken(i)
         prots = AddProtHRStrecke(mystrecke, rProt)
 
         If prots IsNot Nothing Then
@@ -571,16 +569,12 @@ Public Class ClsZWIRNProt
     Dim allProt As New FB712EngToolsLib.clsErrCol
     Dim s, l1 As String 'Hilfszeile
     Dim slatte As String = " (Bolzenlatte)"
-    Dim Mr As Integer
     Dim Ze As Integer 'Zeilenanfang/Überschriften
     Dim Hi As Integer 'H-Anfang
     Dim Ri As Integer 'R-Anfang
     Dim Di As Integer 'Tabellenende
     Dim Zl As Integer 'Zeilenlänge
     Dim nLattebei, nLattebeiR As Integer
-    Dim okorr As Boolean
-    Dim m1, m2, a, b, Dhr As Double
-    Dim nFehlerMfg As Boolean
 
     s = New String(" "c, Zl)
     Zl = ZL_QUER
@@ -640,11 +634,11 @@ Public Class ClsZWIRNProt
     s = New String(" "c, Zl)
     Mid(s, Ze) = "Datum            /Zeit"
     Mid(s, Hi) = "!"
-    Mid(s, Hi + 2) = CStr(Mid(rHRStrecke.Hin.Datum, 1, 2) & "." & Mid(rHRStrecke.Hin.Datum, 3, 2) & "." & Mid(rHRStrecke.Hin.Datum, 5, 4))
+    Mid(s, Hi + 2) = Mid(rHRStrecke.Hin.Datum, 1, 2) & "." & Mid(rHRStrecke.Hin.Datum, 3, 2) & "." & Mid(rHRStrecke.Hin.Datum, 5, 4)
     Mid(s, (Hi + 15)) = "/ " & Mid(rHRStrecke.Hin.ZeitB, 1, 2) & "." & Mid(rHRStrecke.Hin.ZeitB, 3, 2)
     Mid(s, Ri) = "!"
     If rHRStrecke.hr = 2 Then
-      Mid(s, (Ri + 2)) = CStr(Mid(rHRStrecke.Rueck.Datum, 1, 2) & "." & Mid(rHRStrecke.Rueck.Datum, 3, 2) & "." & Mid(rHRStrecke.Rueck.Datum, 5, 4))
+      Mid(s, (Ri + 2)) = Mid(rHRStrecke.Rueck.Datum, 1, 2) & "." & Mid(rHRStrecke.Rueck.Datum, 3, 2) & "." & Mid(rHRStrecke.Rueck.Datum, 5, 4)
       Mid(s, (Ri + 15)) = "/ " & Mid(rHRStrecke.Rueck.ZeitB, 1, 2) & "." & Mid(rHRStrecke.Rueck.ZeitB, 3, 2)
     End If
     Mid(s, Di) = "!"
@@ -1066,7 +1060,7 @@ Ende: 'Rückgabeparameter setzen
     protHP.AddString(New String(" "c, mProtRand) & "von            nach")
     protHP.AddString(New String(" "c, mProtRand) & "---------------------------")
     For i = 0 To mPrj.HRStrecken.Count - 1
-      mystrecke = CType(mPrj.HRStrecken(i), NivDatenLib.clsZWIRNHRStrecke)
+      mystrecke = mPrj.HRStrecken(i)
       ' Lists only runs with NonAkt False. Each point is shown as its first 10 characters, then
       ' "/", then its last character; the "-" at Zz + 13 survives because the AP text ends at Zz +
       ' 11.
@@ -1087,14 +1081,12 @@ Ende: 'Rückgabeparameter setzen
   ''' <summary>
   ''' Erzeugt das Protokoll für die Kalibrierwerte einer Latte
   ''' </summary>
-  ''' <param name="lp">Daten der Kalibrierlatte</param>
+  ''' <param name="klatte">Daten der Kalibrierlatte</param>
   ''' <returns>Spaltenvektor mit Protokoll</returns>
-  Private Function CreateProtKalibNeu(ByVal lp As NivDatenLib.clsKalLatte) As FB712EngToolsLib.clsErrCol
-    Dim klatte As NivDatenLib.clsKalLatte
+  Private Function CreateProtKalibNeu(ByVal klatte As NivDatenLib.clsKalLatte) As FB712EngToolsLib.clsErrCol
     Dim Lx As Integer
     Dim ProtKalibLine As New FB712EngToolsLib.clsErrCol 'Rohprotokoll
 
-    klatte = CType(lp, NivDatenLib.clsKalLatte)
     ProtKalibLine.AddString("")
     ' The staff pair key is looked up from the staff number, which CInt converts, so a non-numeric
     ' Nr raises an error here.
@@ -1108,7 +1100,7 @@ Ende: 'Rückgabeparameter setzen
       ProtKalibLine.AddString(New String(" "c, mProtRand) & "Kalibrierdatei             :        " & s)
     End If
     ProtKalibLine.AddString(New String(" "c, mProtRand) & "Kalibrierstelle            :    " & modFB712EngTools.FormatStr(klatte.Eichstelle, 15))
-    ProtKalibLine.AddString(New String(" "c, mProtRand) & "Kalibrierdatum             :         " & modFB712EngTools.FormatStr(CStr(klatte.Datum), 10))
+    ProtKalibLine.AddString(New String(" "c, mProtRand) & "Kalibrierdatum             :         " & modFB712EngTools.FormatStr(klatte.Datum, 10))
     ProtKalibLine.AddString("")
     ProtKalibLine.AddString("")
 
@@ -1182,9 +1174,9 @@ Ende: 'Rückgabeparameter setzen
 
       If mPrj.WorkModus And clsZWIRNDoc.Work.TestPrjKorr Then
         If mPrj.WorkModus And clsZWIRNDoc.Work.SortLINIV Then
-          protAllg.AddString(New String(" "c, mProtRand) & "  LINIV (sortiert):          " & CType(mPrj.FileLINIV, String))
+          protAllg.AddString(New String(" "c, mProtRand) & "  LINIV (sortiert):          " & mPrj.FileLINIV)
         Else
-          protAllg.AddString(New String(" "c, mProtRand) & "  LINIV:                     " & CType(mPrj.FileLINIV, String))
+          protAllg.AddString(New String(" "c, mProtRand) & "  LINIV:                     " & mPrj.FileLINIV)
         End If
 
       End If
@@ -1263,7 +1255,7 @@ Ende: 'Rückgabeparameter setzen
     Clear()
     Dim i As Integer
     Dim Ze As Integer, Hi As Integer
-    Dim Di As Integer, Vm As Integer
+    Dim Di As Integer
     Dim De As Integer, SZ As Integer
     Dim Az As Integer, Li As Integer
     Dim GX As Integer
@@ -1294,7 +1286,7 @@ Ende: 'Rückgabeparameter setzen
     Dim Viz As Integer 'Zeilen je Strecke
     For i = 0 To mPrj.AllStrecken.Count - 1
 
-      mystrecke = CType(mPrj.AllStrecken(i), NivDatenLib.clsZWIRNStrecke)
+      mystrecke = mPrj.AllStrecken(i)
       Viz = 3
 
       bstr = New String(" "c, Zl)
@@ -1322,7 +1314,7 @@ Ende: 'Rückgabeparameter setzen
       Mid(Rst, SZ) = Format2(mystrecke.Instr, "###0")
       Mid(Rst, Az) = Format2(mystrecke.Beob, "###0")
       ' Arb_Nr is shown as its first two characters, then "_", then characters 3 to 8.
-      Mid(Rst, Li) = Mid(CStr(mystrecke.Arb_Nr), 1, 2) & "_" & Mid(CStr(mystrecke.Arb_Nr), 3, 6)
+      Mid(Rst, Li) = Mid(mystrecke.Arb_Nr, 1, 2) & "_" & Mid(mystrecke.Arb_Nr, 3, 6)
       If mystrecke.HRAbbr = 9 Then Viz = 4 'Abbruch
 
       If Xy > mAnzProtZeilen - Viz Then Xy = 8
@@ -1352,8 +1344,8 @@ Fehlerbehandlung:
     Clear()
     Dim i As Integer
     Dim st, rst As String
-    Dim Hz, Hi, Ri, Aa, Ab, Cd, Ls, Ge, Ze, Le, Hg, Lg, Wg, Sf As Integer
-    Dim Ez, mZ, Zz As Integer
+    Dim Hz, Hi, Ri, Aa, Ab, Cd, Ls, Ge, Ze, Le, Hg, Lg As Integer
+    Dim mZ, Zz As Integer
     Dim ga, gb, gc As Boolean
     Dim gaAlle, gbAlle, gcAlle As Boolean
     Dim Fresult As Boolean
@@ -1388,7 +1380,7 @@ Fehlerbehandlung:
     mZ = 10
 
     For i = 0 To mPrj.HRStrecken.Count - 1
-      mystrecke = CType(mPrj.HRStrecken(i), NivDatenLib.clsZWIRNHRStrecke)
+      mystrecke = mPrj.HRStrecken(i)
       ' The per-run flags are reset here. gaAlle, gbAlle and gcAlle only ever become True, and
       ' after the loop they decide which legend lines appear.
       gb = False
@@ -1450,7 +1442,7 @@ Fehlerbehandlung:
       End If
       Mid(rst, (Ze)) = mystrecke.Hin.LinieS
       If mystrecke.hr = 2 Then
-        Mid(rst, (Ze + 7)) = CStr(mystrecke.Rueck.LinieS)
+        Mid(rst, (Ze + 7)) = mystrecke.Rueck.LinieS
 
       End If
 
@@ -1535,8 +1527,8 @@ Fehlerbehandlung:
     Clear()
     Dim i As Integer
     Dim st, rst As String
-    Dim Hz, Hi, Ri, Aa, Ab, Cd, Ls, Ge, Ze, Le, Hg, Lg, Wg, Sf As Integer
-    Dim Ez, mZ, Zz As Integer
+    Dim Hz, Hi, Ri, Aa, Ab, Cd, Ls, Ge, Ze, Le, Hg, Lg As Integer
+    Dim mZ, Zz As Integer
     Dim ga, gb, gc As Boolean
     Dim gaAlle, gbAlle, gcAlle As Boolean
     Dim Fresult As Boolean
@@ -1571,7 +1563,7 @@ Fehlerbehandlung:
     mZ = 10
 
     For i = 0 To mPrj.HRStrecken.Count - 1
-      mystrecke = CType(mPrj.HRStrecken(i), NivDatenLib.clsZWIRNHRStrecke)
+      mystrecke = mPrj.HRStrecken(i)
       gb = False
       gc = False
       ga = False
@@ -1636,7 +1628,7 @@ Fehlerbehandlung:
 
       Mid(rst, (Ze)) = mystrecke.Hin.LinieS
       If mystrecke.hr = 2 Then
-        Mid(rst, (Ze + 7)) = CStr(mystrecke.Rueck.LinieS)
+        Mid(rst, (Ze + 7)) = mystrecke.Rueck.LinieS
       End If
 
       If mZ > mAnzProtZeilen - 3 Then mZ = 10
@@ -1744,8 +1736,8 @@ Fehlerbehandlung:
       protGen = CreateProtZWIRNKopf("Genauigkeitsbetrachtung (unbereinigt)", True)
     End If
 
-    For i = 0 To CType(lv.Count - 1, Integer)
-      mystrecke = CType(lv(i), NivDatenLib.clsZWIRNHRStrecke)
+    For i = 0 To lv.Count - 1
+      mystrecke = lv(i)
       If mystrecke.hr = 2 Then
         ' Weg in metres becomes km here. The same dd is added into nsum, which the page prints as
         ' the total in Dkm.
@@ -1953,7 +1945,6 @@ Fehlerbehandlung:
   Public Function AddProtHPStrecke(ByVal rPrj As ClsZWIRNDoc, ByVal rHPStrecke As NivDatenLib.clsZWIRNHPStrecke, ByVal rHRStrecke As NivDatenLib.clsZWIRNHRStrecke, ByVal rProt As FB712EngToolsLib.clsErrCol) As Boolean
 
     Dim s, fpkt, npkt, swpkt As String
-    Dim Ze As Integer
     Dim hr As Integer
     Dim bz As Boolean = False           'Flag für abweichende Genauigkeit
     Dim Zz As Integer
@@ -1971,10 +1962,10 @@ Fehlerbehandlung:
     ' npkt is the point the chain currently stands on. It starts at the first component's AP, or
     ' at its EP when that EP equals rHPStrecke.AP, so that the listing starts from the merged
     ' run's start point.
-    npkt = CStr(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(0))).AP)
-    If rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(0))).EP = rHPStrecke.AP Then npkt = CStr(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(0))).EP)
+    npkt = rPrj.HRStrecken(rHPStrecke.StrIdx(0)).AP
+    If rPrj.HRStrecken(rHPStrecke.StrIdx(0)).EP = rHPStrecke.AP Then npkt = rPrj.HRStrecken(rHPStrecke.StrIdx(0)).EP
     hr = rHRStrecke.hr
-    Dim hrg As Integer = CInt(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(0))).Hin.hd.Genau)
+    Dim hrg As Integer = rPrj.HRStrecken(rHPStrecke.StrIdx(0)).Hin.hd.Genau
     Dim s1 As Double, s2 As Double
     Dim richtungHin As Integer
     For i As Integer = 0 To InitStrecke - 1
@@ -1983,8 +1974,8 @@ Fehlerbehandlung:
       ' Column 22 falls between the from point (Zz to Zz + 11) and the to point (from Zz + 15)
       ' only while ProtRand is 8.
       Mid(s, 22) = "-"
-      fpkt = CStr(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).AP) 'vp
-      swpkt = CStr(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).EP)  'np
+      fpkt = rPrj.HRStrecken(rHPStrecke.StrIdx(i)).AP 'vp
+      swpkt = rPrj.HRStrecken(rHPStrecke.StrIdx(i)).EP  'np
       ' A component whose EP is the current point is walked backwards: from and to are swapped and
       ' richtungHin becomes -1. Example: merged A→C with components B→A and B→C. npkt starts at A,
       ' the first component is shown as A-B reversed, and the second as B-C forward.
@@ -1999,29 +1990,29 @@ Fehlerbehandlung:
       ' The back-run columns, WS and the limits are filled only when both this component and the
       ' merged run have hr = 2.
       If richtungHin = 1 Then
-        Mid(s, Zz + 28) = Format3(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Hin.dH, "###0.00000")
-        Mid(s, Zz + 39) = Format3(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Hin.Weg, "###0")
-        If rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).hr = 2 And hr = 2 Then
-          Mid(s, Zz + 43) = Format3(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Rueck.dH, "###0.00000")
-          Mid(s, Zz + 54) = Format3(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Rueck.Weg, "###0")
-          Mid(s, Zz + 60) = Format3(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).DiffdH, "##0")
+        Mid(s, Zz + 28) = Format3(rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Hin.dH, "###0.00000")
+        Mid(s, Zz + 39) = Format3(rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Hin.Weg, "###0")
+        If rPrj.HRStrecken(rHPStrecke.StrIdx(i)).hr = 2 And hr = 2 Then
+          Mid(s, Zz + 43) = Format3(rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Rueck.dH, "###0.00000")
+          Mid(s, Zz + 54) = Format3(rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Rueck.Weg, "###0")
+          Mid(s, Zz + 60) = Format3(rPrj.HRStrecken(rHPStrecke.StrIdx(i)).DiffdH, "##0")
 
           ' The limits, multiplied by 10, are printed only when ZulWiderspruchStrecke3 returns
           ' Nothing.
-          If rPrj.ZulWiderspruchStrecke3(rPrj.FGKennLand, CInt(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Hin.hd.Genau), CDbl(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Weg / 1000), s1, s2) Is Nothing Then
+          If rPrj.ZulWiderspruchStrecke3(rPrj.FGKennLand, rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Hin.hd.Genau, rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Weg / 1000, s1, s2) Is Nothing Then
             Mid(s, Zz + 67) = Format3(s1 * 10, "##0") ' vzsu
             Mid(s, Zz + 72) = Format3(s2 * 10, "##0") ' vzso
           End If
         End If
-      ElseIf rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).hr = 2 Then
-        Mid(s, Zz + 28) = Format3(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Rueck.dH, "###0.00000")
-        Mid(s, Zz + 39) = Format3(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Rueck.Weg, "###0")
+      ElseIf rPrj.HRStrecken(rHPStrecke.StrIdx(i)).hr = 2 Then
+        Mid(s, Zz + 28) = Format3(rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Rueck.dH, "###0.00000")
+        Mid(s, Zz + 39) = Format3(rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Rueck.Weg, "###0")
         If hr = 2 Then
-          Mid(s, Zz + 43) = Format3(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Hin.dH, "###0.00000")
-          Mid(s, Zz + 54) = Format3(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Hin.Weg, "###0")
-          Mid(s, Zz + 60) = Format3(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).DiffdH, "##0")
+          Mid(s, Zz + 43) = Format3(rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Hin.dH, "###0.00000")
+          Mid(s, Zz + 54) = Format3(rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Hin.Weg, "###0")
+          Mid(s, Zz + 60) = Format3(rPrj.HRStrecken(rHPStrecke.StrIdx(i)).DiffdH, "##0")
 
-          If rPrj.ZulWiderspruchStrecke3(rPrj.FGKennLand, CInt(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Hin.hd.Genau), CDbl(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Weg / 1000), s1, s2) Is Nothing Then
+          If rPrj.ZulWiderspruchStrecke3(rPrj.FGKennLand, rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Hin.hd.Genau, rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Weg / 1000, s1, s2) Is Nothing Then
             Mid(s, Zz + 67) = Format3(s1 * 10, "##0") ' vzsu
             Mid(s, Zz + 72) = Format3(s2 * 10, "##0") ' vzso
           End If
@@ -2029,14 +2020,14 @@ Fehlerbehandlung:
       Else
         ' A reversed component without a back run shows its forward dh negated, so the sign
         ' follows the direction of the chain.
-        Mid(s, Zz + 28) = Format3(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Hin.dH * -1, "###0.00000")
-        Mid(s, Zz + 39) = Format3(rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Hin.Weg, "###0")
+        Mid(s, Zz + 28) = Format3(rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Hin.dH * -1, "###0.00000")
+        Mid(s, Zz + 39) = Format3(rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Hin.Weg, "###0")
       End If
 
       rProt.AddString(s)
 
       ' Every component's Genau is compared with the first component's, not with its neighbour's.
-      If rPrj.HRStrecken(CInt(rHPStrecke.StrIdx(i))).Hin.hd.Genau <> hrg Then bz = True
+      If rPrj.HRStrecken(rHPStrecke.StrIdx(i)).Hin.hd.Genau <> hrg Then bz = True
     Next i
 
 

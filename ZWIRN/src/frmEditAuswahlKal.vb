@@ -118,7 +118,6 @@ Public Class frmEditAuswahlKal
     Private Sub KalsToCb(ByVal pLatte1 As clsZWIRNKalLatte, ByVal pLatte2 As clsZWIRNKalLatte)
         Dim i As Long
         Dim AKalLatte As clsKalLatte
-        Dim AInt As Integer
         Dim aKey As String
         Dim ASort As SortedList
 
@@ -131,8 +130,7 @@ Public Class frmEditAuswahlKal
 
         For i = 0 To mKals.Count - 1
             AKalLatte = mKals.Item(CInt(i))
-            AInt = AKalLatte.Latte.KeyTyp
-            If AKalLatte.Latte.Nr = CStr(pLatte1.NrLatte) And AInt = pLatte1.TypLatte Then
+            If AKalLatte.Latte.Nr = pLatte1.NrLatte And AKalLatte.Latte.KeyTyp = pLatte1.TypLatte Then
                 aKey = AKalLatte.DatumToSort
 
                 ' SortedList.Add throws if two calibrations of the same rod have the same
@@ -158,8 +156,7 @@ Public Class frmEditAuswahlKal
 
         For i = 0 To mKals.Count - 1
             AKalLatte = mKals.Item(CInt(i))
-            AInt = AKalLatte.Latte.KeyTyp
-            If AKalLatte.Latte.Nr = CStr(pLatte2.NrLatte) And AInt = pLatte2.TypLatte Then
+            If AKalLatte.Latte.Nr = pLatte2.NrLatte And AKalLatte.Latte.KeyTyp = pLatte2.TypLatte Then
                 aKey = AKalLatte.DatumToSort
                 ASort.Add(aKey, AKalLatte)
             End If

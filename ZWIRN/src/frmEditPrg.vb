@@ -158,7 +158,6 @@ Public Class frmEditPrg
             ' Filled with spaces to 255 characters before being passed in for the country info.
             lLaenderInfo = New String(" "c, 255)
             GetInfoLand(llaenderkennung, lLaenderInfo, ldatum)
-            larrLaenderInfo = New ArrayList
             larrLaenderInfo = FB712EngToolsLib.modFB712EngTools.TokensToArrayList2(lLaenderInfo, ",")
             ' The second comma-separated field is shown as the country name.
             Dim laenderName As String = CStr(larrLaenderInfo(1))

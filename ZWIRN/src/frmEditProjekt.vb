@@ -311,7 +311,7 @@ Public Class frmEditProjekt
         ' The stored bit 32 and file name are read before the lines below overwrite them. ChgData
         ' is therefore set only if the checkbox or the path differs from what the project held
         ' when this method began.
-        If oldModePunkte <> CBool(chkWorkPunktdaten.Checked) Or
+        If oldModePunkte <> chkWorkPunktdaten.Checked Or
             mPrj.FilePunktdaten <> txtFilePunkte.Text Then
             '5.4.2004
             mPrj.ChgData = 1
@@ -412,7 +412,7 @@ Public Class frmEditProjekt
         ' One item is added per correction state, in list order. The combo index therefore equals
         ' the index into KorrStaende, which IdxKorrStand and the tooltip rely on.
         For i1 = 0 To mPrj.KorrStaende.Count - 1
-            std = CType(mPrj.KorrStaende.Item(i1), NivDatenLib.clsNivKorrStand)
+            std = mPrj.KorrStaende.Item(i1)
 
             cbKorrSt.Items.Add(std.Kenn)
 

@@ -201,13 +201,9 @@ L0:
     Public Overridable Function GetNearestPunkt()
         Dim pret As Object = Nothing
         Dim pPunktMin As Object = Nothing
-        Dim pPunktMin1 As Object = Nothing
-        Dim xipix, yipix As Double
         Dim X, Y, yUr, xUr As Double
         Dim distMin As Double
 
-        yipix = Y0Maus
-        xipix = X0Maus
         yUr = OptView.YUr
         xUr = OptView.XUr
         ' Mouse pixels are shifted by the view origin and divided by the scale to give map
@@ -222,16 +218,6 @@ L0:
         pPunktMin = mPunkte.GetNearestPunkt(Y, X, distMin)
         If (Not pPunktMin Is Nothing) Then
             pret = pPunktMin
-        End If
-        If (Not pPunktMin Is Nothing AndAlso Not pPunktMin1 Is Nothing) Then
-            Dim d1, d2 As Double
-            d1 = pPunktMin.GetDistanz(Y, X)
-            d2 = pPunktMin1.GetDistanz(Y, X)
-            If d2 < d1 Then
-                pret = pPunktMin1
-            Else
-                pret = pPunktMin
-            End If
         End If
 
         GetNearestPunkt = pret
@@ -265,7 +251,7 @@ L0:
     ''' values are ignored.
     ''' </summary>
     Public Sub UpdateByMsg(ByVal msg As Integer)
-        Dim x, y, dx, dy As Double
+        Dim x, y As Double
         Select Case msg
             Case 3
                 If Not mHRStrecken Is Nothing AndAlso Not mHRStrecken.AktStrecke Is Nothing Then
@@ -278,7 +264,7 @@ L0:
                 End If
             Case 5
                 If Not mPunkte.AktPunkt Is Nothing Then
-                    ChangeUrsprungByMiddle(CType(mPunkte.AktPunkt.YM, Double), CType(mPunkte.AktPunkt.XM, Double))
+                    ChangeUrsprungByMiddle(mPunkte.AktPunkt.YM, mPunkte.AktPunkt.XM)
                     mViewsTemp = mViewsTemp Or VIEWLAGETEMP_AKTPUNKT
                     Call AktView()
                 End If
@@ -300,7 +286,7 @@ L0:
         Dim i As Integer
         Dim pStrecke As NivDatenLib.clsZWIRNStrecke
         For i = 0 To rStrecken.Count - 1
-            pStrecke = CType(rStrecken.Item(i), NivDatenLib.clsZWIRNStrecke)
+            pStrecke = rStrecken.Item(i)
             DrawStrecke(rGraph, pStrecke, rPen, rOpt)
         Next
     End Sub
@@ -420,10 +406,8 @@ L0:
     Public Function GetNearestHRStreckeByMPos() As NivDatenLib.clsZWIRNHRStrecke
         Dim pret As NivDatenLib.clsZWIRNHRStrecke = Nothing
         Dim dmin, ipX, ipY As Double
-        Dim X, Y, xipix, yipix, yUr, xUr As Double
+        Dim X, Y, yUr, xUr As Double
         dmin = 10 / OptView.MassY
-        yipix = Y0Maus
-        xipix = X0Maus
         yUr = OptView.YUr
         xUr = OptView.XUr
         Y = yUr + Y0Maus
@@ -440,11 +424,9 @@ L0:
         Dim pret As NivDatenLib.clsZWIRNStrecken = Nothing
         Dim Strecke As NivDatenLib.clsZWIRNStrecke = Nothing
         Dim dmin, ipX, ipY As Double
-        Dim X, Y, xipix, yipix, yUr, xUr As Double
+        Dim X, Y, yUr, xUr As Double
 
         dmin = 10 / OptView.MassY
-        yipix = Y0Maus
-        xipix = X0Maus
         yUr = OptView.YUr
         xUr = OptView.XUr
         Y = yUr + Y0Maus

@@ -426,12 +426,12 @@ Public Class ClsZWIRNProt
       Mid(zl2, (pD + 2)) = mPrj.KorrStaende(s.IdxKorrStand).Kenn
 
       If St <> cNivEnum.eStNivVerfahren.Trigo Then
-        Dim tmp2 As Integer = CType(s.DiffDh, Integer)
+        Dim ws As Integer = CType(s.DiffDh, Integer)
         'check Difdh in Grenzen und ggf. *** eintragen
-        If (Math.Abs(tmp2) >= 100) Then
+        If (Math.Abs(ws) >= 100) Then
           Mid(zl2, (pE + 2)) = "***"
         Else
-          Mid(zl2, (pE + 2)) = Format2((tmp2), "##0")
+          Mid(zl2, (pE + 2)) = Format2(ws, "##0")
         End If
       End If
       rProt.AddString(zl2)

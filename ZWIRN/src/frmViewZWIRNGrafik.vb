@@ -64,12 +64,12 @@ Public Class FrmViewZWIRNGrafik
     ''' project. WithData is set only after they are assigned.
     ''' </summary>
     Public Overrides Sub MakeAfterConnectPrj()
-        Dim mPrj As ClsZWIRNDoc
+        Dim pPrj As ClsZWIRNDoc
         MyBase.MakeAfterConnectPrj()
-        mPrj = Prj
-        mPunkte = mPrj.Punktdaten
-        mHRStrecken = mPrj.HRStrecken
-        mStreckenAll = mPrj.AllStrecken
+        pPrj = Prj
+        mPunkte = pPrj.Punktdaten
+        mHRStrecken = pPrj.HRStrecken
+        mStreckenAll = pPrj.AllStrecken
         Me.WithData = True
     End Sub
 

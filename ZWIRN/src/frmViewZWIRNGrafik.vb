@@ -199,8 +199,6 @@ L0:
     End Sub
 
     Public Overridable Function GetNearestPunkt()
-        Dim pret As Object = Nothing
-        Dim pPunktMin As Object = Nothing
         Dim X, Y, yUr, xUr As Double
         Dim distMin As Double
 
@@ -215,12 +213,7 @@ L0:
         ' The 10-pixel search radius in map units uses MassY for both axes. For example, MassY = 2
         ' gives 5 units.
         distMin = 10 / OptView.MassY
-        pPunktMin = mPunkte.GetNearestPunkt(Y, X, distMin)
-        If (Not pPunktMin Is Nothing) Then
-            pret = pPunktMin
-        End If
-
-        GetNearestPunkt = pret
+        GetNearestPunkt = mPunkte.GetNearestPunkt(Y, X, distMin)
     End Function
 
     Public Overrides Sub MarkerPunktByPKZ(ByVal PKZ As String, ByVal rOpt As clsOptGrafik)
